@@ -1,0 +1,3 @@
+' Stand-in placeholder: replaced by the stand-in's own files.
+Friend Module PlaceholderInfragistics
+End Module

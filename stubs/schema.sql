@@ -1,0 +1,1 @@
+-- Stand-in database schema: the HR tables the parts read and write, in types SQL Server also takes.
