@@ -107,15 +107,15 @@ Partial Public Class XMLCreator
 
         End Sub
 
-        Public Sub AddNode(name As String, Optional value As String = Nothing, Optional node As XmlElement = Nothing, Optional eid As String = Nothing)
+        Public Sub AddNode(name As String, Optional value As String = Nothing, Optional parent As XmlElement = Nothing, Optional index As String = Nothing)
 
             Dim child As XmlElement = Report.CreateElement(name)
             If value IsNot Nothing Then child.InnerText = value
-            If eid IsNot Nothing Then child.SetAttribute("ID", eid)
+            If index IsNot Nothing Then child.SetAttribute("ID", index)
             ' Without a parent, the child goes under the root element, which is SWFCReport as
             ' created in New.
-            If node Is Nothing Then node = Report.FirstChild
-            node.AppendChild(child)
+            If parent Is Nothing Then parent = Report.FirstChild
+            parent.AppendChild(child)
 
         End Sub
 
@@ -366,7 +366,7 @@ Public Class Helper
         Dim location As String = " IN ( "
         If locations.Contains(",") Then
             Dim locationsarray As String() = locations.Split(",")
-            For Each loc In locationsarray
+            For Each loc As String In locationsarray
                 location &= "'" & loc.Trim.Replace("'", "''") & "',"
             Next
             ' Drops the comma left after the last entry.

@@ -556,10 +556,10 @@ Partial Public Class SWFCErrorReport
 
             OpenedForm = WFCdata.fncGetForm("frmPrintSelection", GlobalEnvironment.mobjEnvironment)
             ' print rteports
-            CreateSummaryData()
+            'CreateSummaryData()
             OpenedForm.XMLReport(ReportParams, LatestDataXML)
             ' This is reached only when every step above succeeds.
-            Call System.Runtime.InteropServices.Marshal.FinalReleaseComObject(WFCdata)
+            If WFCdata.GetType().IsCOMObject Then Call System.Runtime.InteropServices.Marshal.FinalReleaseComObject(WFCdata)
 
         Catch ex As Exception
             MsgBox(ex.Message.ToString)

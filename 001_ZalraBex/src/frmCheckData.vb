@@ -410,7 +410,7 @@ Public Class frmCheckData
             ' ShowDialog blocks until the maintenance form closes, so the grids are rebuilt only
             ' after the edit.
             thisform.ShowDialog()
-            RefreshGrids()
+            SWFCErrRep.AbsenceDict.Clear() : LoadRecordSetUpdateList("select code_id, description, swcabs_id from pnlabsent", "") : RefreshGrids()
 
         Catch ex As Exception
             MsgBox("There was an error retrieving the absence.  Error: " & vbNewLine & ex.Message)

@@ -125,7 +125,7 @@ Public Class frmStaffChecks
                         errorCount += errors.Count
                         hrRecord = _staffData.GetHRRecord(employee.emp_id)
 
-                        For Each err In errors
+                        For Each err As ErrorObject In errors
                             If e IsNot Nothing Then
                                 ' The argument order must match the column order in
                                 ' InitialiseDataTable.

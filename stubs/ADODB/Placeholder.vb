@@ -1,3 +1,0 @@
-' Stand-in placeholder: replaced by the stand-in's own files.
-Friend Module PlaceholderADODB
-End Module

@@ -1,0 +1,71 @@
+' Stand-in for the HR desktop's message library (JSMessage): JSMsg shows a message window and
+' returns it, so the caller reads the user's answer from its DialogResult.
+' Setting HR_MESSAGE_ANSWER (Yes, No or OK) answers every message without showing it (the text goes
+' to standard error): unattended runs and tests use it.
+Namespace JSMessage
+
+    Public Class ErrorCode
+        Public Enum ErrorCodes
+            FATAL
+            SIR_ErrorReadingFile
+            RecordNotFound
+            HRYesNoQuestion
+            HRTypeError
+            HRInvalidPath
+        End Enum
+    End Class
+
+    Public Class CallHandler
+
+        ''' <summary>
+        ''' Shows the message (caption as its heading, title on the window; Yes/No buttons for
+        ''' HRYesNoQuestion, OK otherwise) and returns the closed message window.
+        ''' </summary>
+        Public Shared Function JSMsg(ByVal code As ErrorCode.ErrorCodes, ByVal message As String, ByVal caption As String, ByVal title As String, ByVal a As Object, ByVal b As Object) As Form
+            If message = "" AndAlso code = ErrorCode.ErrorCodes.HRInvalidPath Then message = "The path is not valid."
+            Dim window As New MessageWindow(code, message, caption, title)
+            Dim answer = AutoAnswer(title, message)
+            If answer = DialogResult.None Then
+                window.ShowDialog()
+            Else
+                window.DialogResult = If(code = ErrorCode.ErrorCodes.HRYesNoQuestion, answer, DialogResult.OK)
+            End If
+            Return window
+        End Function
+
+        ''' <summary>The HR_MESSAGE_ANSWER setting's answer (the message is written to standard error); None when unset.</summary>
+        Friend Shared Function AutoAnswer(ByVal title As String, ByVal message As String) As DialogResult
+            Dim setting = Environment.GetEnvironmentVariable("HR_MESSAGE_ANSWER")
+            If String.IsNullOrEmpty(setting) Then Return DialogResult.None
+            Console.Error.WriteLine("Message [" & title & "] " & message & " -> " & setting)
+            Return CType([Enum].Parse(GetType(DialogResult), setting, True), DialogResult)
+        End Function
+
+        Private Class MessageWindow
+            Inherits Form
+
+            Public Sub New(ByVal code As ErrorCode.ErrorCodes, ByVal message As String, ByVal caption As String, ByVal title As String)
+                Text = title
+                FormBorderStyle = FormBorderStyle.FixedDialog
+                StartPosition = FormStartPosition.CenterScreen
+                MinimizeBox = False
+                MaximizeBox = False
+                Dim body As New Label With {.AutoSize = True, .MaximumSize = New Size(460, 0), .Location = New Point(12, 12),
+                                            .Text = If(caption = "", "", caption & vbCrLf & vbCrLf) & message}
+                Dim size = body.GetPreferredSize(New Size(460, 0))
+                ClientSize = New Size(Math.Max(size.Width + 24, 200), size.Height + 64)
+                Controls.Add(body)
+                Dim answers = If(code = ErrorCode.ErrorCodes.HRYesNoQuestion, {DialogResult.No, DialogResult.Yes}, {DialogResult.OK})
+                Dim right = ClientSize.Width - 12
+                For Each answer In answers
+                    Dim button As New Button With {.Text = answer.ToString(), .DialogResult = answer, .Size = New Size(80, 26)}
+                    button.Location = New Point(right - button.Width, ClientSize.Height - 38)
+                    right -= button.Width + 8
+                    Controls.Add(button)
+                    AcceptButton = button
+                Next
+            End Sub
+        End Class
+    End Class
+
+End Namespace

@@ -1,0 +1,273 @@
+' Tests of the School Workforce Census jobs (Z1 submit screen, Z2 submit, Z3 qualifying query,
+' Z11 attachment, Z12 GenerateSWFC) and the census rules they rest on, on a temp database holding
+' two locations of one establishment and a few staff.
+Imports System.IO
+Imports System.Xml
+Imports ZalraBex
+
+Public Class CensusTests
+    Implements IDisposable
+
+    Private ReadOnly folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "census-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly desktop As New JSDesktopV2.frmMain
+
+    Public Sub New()
+        TestDatabase.Fresh()
+        Directory.CreateDirectory(folder)
+        ' Census 2025, reference date 06/11/2025, every module included.
+        For Each p In New Dictionary(Of String, String) From {{"SWCYEAR", "2025"}, {"SWCMONTH", "11"}, {"SWCDATE", "06"}, {"SWCSER", "7"}, {"SWCCON", "T"}, {"SWCABS", "T"}, {"SWCCUR", "T"}, {"SWCQUA", "T"}}
+            TestDatabase.Exec("INSERT INTO ADMCNTRL (VARIATION_ID, MODULE_ID, PARAM_ID, PARAM_VALUE) VALUES ('1', 'PAY', ?, ?)", p.Key, p.Value)
+        Next
+        TestDatabase.Exec("INSERT INTO PNLLOCS (VARIATION_ID, CODE_ID, DESCRIPTION, ESTABLISHMENT, LA_NUMBER, OCC_QTS, OCC_NOTQTS, OCC_NOTKNWN) VALUES ('1', 'A01', 'North School', '4001', '370', 2, 1, 0), ('1', 'A02', 'North Annex', '4001', '370', 0, 0, 1)")
+        Staff("E001", "A01", "Alice Mary", "Smith", "2015-09-01", Nothing, "Y")
+        Staff("E002", "A02", "Bob", "Jones", "2020-01-06", Nothing, Nothing)
+        Staff("E003", "A01", "Carol", "Old", "2010-01-01", "2024-07-31", "Y")   ' left before the census year
+        Staff("E004", "A01", "Dan", "Gone", "2012-01-01", "2025-03-31", "N")    ' not submitted
+        Staff("E005", "A01", "Eve", "New", "2025-12-01", Nothing, "Y")          ' starts after the reference date
+        TestDatabase.Exec("INSERT INTO PNLEMPABS (VARIATION_ID, EMP_ID, SEQ_ID, ABSENT_ID, POST_SEQ_ID, START_DATE, END_DATE, DURATION) VALUES ('1', 'E001', 1, 'SICK', 1, '2025-01-13', '2025-01-17', 500)")
+        TestDatabase.Exec("INSERT INTO PNLABSENT (VARIATION_ID, CODE_ID, DESCRIPTION, SWCABS_ID) VALUES ('1', 'SICK', 'Sickness', 'SIC')")
+        TestDatabase.Exec("INSERT INTO PNLEMPQUA (VARIATION_ID, EMP_ID, SEQ_ID, ANALYSIS_ID, CLASS_ID, SUBJ1_ID, SUBJ2_ID) VALUES ('1', 'E001', 1, 'BED', 'H1', 'MATH', 'PHYS')")
+        TestDatabase.Exec("INSERT INTO PNLQUAANL (VARIATION_ID, CODE_ID, SWCQUA_ID) VALUES ('1', 'BED', 'BEd')")
+        TestDatabase.Exec("INSERT INTO PNLEMPCURR (VARIATION_ID, EMP_ID, SEQ_ID, CURR_YEAR, CURR_SUBJ_ID, CURR_HOURS, CURR_YEAR_ID) VALUES ('1', 'E001', 1, '2025', 'MAT', 10, '7')")
+        ' Saved queries: all staff of the master table, and the women only.
+        TestDatabase.Exec("INSERT INTO ADMGRIDH (CODE_ID, DESCRIPTION, QUERY_TYPE, GROUP_CODE) VALUES ('QALL', 'All staff', 'Q', 'HR'), ('QWOM', 'Women', 'Q', 'HR')")
+        TestDatabase.Exec("INSERT INTO ADMSQL (QUERY_ID, STATEMENT) VALUES ('QALL', 'SELECT EMP_ID, SURNAME FROM PNLEMPMST WHERE VARIATION_ID = ''1'''), ('QWOM', 'SELECT EMP_ID, SURNAME FROM PNLEMPMST WHERE SEX_ID = ''F''')")
+        desktop.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        desktop.Close()
+        desktop.Dispose()
+        Directory.Delete(folder, True)
+    End Sub
+
+    ' One employee: master and extra records and one post (SEQ_ID the id's number) at the location from the start date.
+    Private Shared Sub Staff(id As String, loc As String, forename As String, surname As String, start As String, left As String, submit As String)
+        TestDatabase.Exec("INSERT INTO PNLEMPMST (VARIATION_ID, EMP_ID, LOC_ID, FORENAME, SURNAME, NI_NUMBER, SEX_ID, PREVNAME, DATE_BIRTH, ETH_ORIG_ID, DATE_START, DATE_LEFT) VALUES ('1', ?, ?, ?, ?, 'AB123456C', ?, '', '1980-03-03', 'WBRI', ?, ?)",
+             id, loc, forename, surname, If(forename.StartsWith("Bob") OrElse forename = "Dan", "M", "F"), start, left)
+        TestDatabase.Exec("INSERT INTO PNLEMPMSTX (VARIATION_ID, EMP_ID, SUBMIT_SIR_RETURN, TEACH_NUMBER, DISAB_ID, QTS_ID, SLT, DATE_START_AGE) VALUES ('1', ?, ?, '12345', 'NO', '1', 'N', '2015-09-01')", id, submit)
+        TestDatabase.Exec("INSERT INTO PNLEMPHST (VARIATION_ID, EMP_ID, SEQ_ID, LOC_ID, START_DATE, END_DATE, CON_TYPE_ID, STATUS_ID, SOC_ID, JOB_GROUP_ID, SALARY, WTE_FACTOR, HOURS_PER_WEEK) VALUES ('1', ?, ?, ?, ?, ?, 'PRM', 'C', '2314', 'TCH', 30000, 1, 32.5)", id, CInt(id.Substring(1)), loc, start, left)
+    End Sub
+
+    ' The census template as the forms load it.
+    Private Shared Function Template() As XmlDocument
+        Dim doc As New XmlDocument
+        Using reader As New StreamReader(GetType(XMLCreator).Assembly.GetManifestResourceStream("ZalraBex.WFC.xml"))
+            doc.LoadXml(reader.ReadToEnd())
+        End Using
+        Return doc
+    End Function
+
+    Private Shared Function Surnames(doc As XmlDocument) As String()
+        Return doc.SelectNodes("Message/SchoolWorkforceMembers/SchoolWorkforceMember/StaffDetails/StaffMemberName/PersonFamilyName").Cast(Of XmlNode).Select(Function(n) n.InnerText).ToArray()
+    End Function
+
+    Private Shared Function Find(Of T As Control)(form As Control, name As String) As T
+        Return CType(form.Controls.Find(name, True)(0), T)
+    End Function
+
+    ' Runs the action as a user would, answering each modal window it opens with answer; returns the windows' texts.
+    Private Shared Function Answering(action As Action, answer As Action(Of Form)) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim handled As New HashSet(Of Form)
+        Using timer As New Timer With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f)).ToArray()
+                                           handled.Add(dialog)
+                                           seen.Add(dialog.Text & ": " & String.Join(" ", Descendants(dialog).Select(Function(c) c.Text)) & " " & CStr(dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(dialog)))
+                                           answer(dialog)
+                                       Next
+                                   End Sub
+            timer.Start()
+            action()
+        End Using
+        Return seen
+    End Function
+
+    ' Clicks the button with the text, or closes the window when it has none.
+    Private Shared Function Click(text As String) As Action(Of Form)
+        Return Sub(dialog)
+                   Dim button = Descendants(dialog).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = text)
+                   If button IsNot Nothing Then button.PerformClick() Else dialog.DialogResult = DialogResult.Cancel
+               End Sub
+    End Function
+
+    Private Shared Function Descendants(control As Control) As IEnumerable(Of Control)
+        Return control.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
+    End Function
+
+    Private Function OpenSubmit() As Form
+        Dim form = desktop.OpenForm("ZalraBex", "frmSubmitWFC")
+        Application.DoEvents()
+        Return form
+    End Function
+
+    Private Shared Function Submit(form As Form, output As String, ParamArray locations() As String) As List(Of String)
+        Dim list = Find(Of ListView)(form, "ListView1")
+        For Each item As ListViewItem In list.Items
+            item.Checked = locations.Contains(item.Text.Split(" "c)(0))
+        Next
+        Find(Of TextBox)(form, "txtFileResult").Text = output
+        Return Answering(Sub() Find(Of Button)(form, "btnSubmit").PerformClick(), Click("Yes"))
+    End Function
+
+    Private Shared Function Status(form As Form) As String
+        Return Find(Of StatusStrip)(form, "objStatus").Items("ObjStatusLabel").Text
+    End Function
+
+    Private Shared Function Saved(name As String) As XmlDocument
+        Dim doc As New XmlDocument
+        doc.Load(name)
+        Return doc
+    End Function
+
+    ' Z1
+    <Fact>
+    Public Sub SubmitScreenListsLocationsAndRestoresStoredChoices()
+        Dim oldCsv = IO.Path.Combine(folder, "vacancies.csv")
+        Dim newCsv = IO.Path.Combine(folder, "agency.csv")
+        File.WriteAllText(oldCsv, "Loc,Post" & vbLf)
+        File.WriteAllText(newCsv, "Loc,Category,Count" & vbLf)
+        File.SetLastWriteTime(oldCsv, Date.Today.AddDays(-90))
+        JSLibrary.HRDataFunctions.gSetParameter("UK", "ADM", "SWFCQUERY", "QWOM")
+        JSLibrary.HRDataFunctions.gSetParameter("UK", "ADM", "SWFCVACPATH", oldCsv)
+        JSLibrary.HRDataFunctions.gSetParameter("UK", "ADM", "SWFCAGPATH", newCsv)
+
+        Dim form = OpenSubmit()
+
+        Assert.Equal({"A01 North School - 4001", "A02 North Annex - 4001"}, Find(Of ListView)(form, "ListView1").Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        Assert.Equal("Women", Find(Of Label)(form, "lblQualQuery").Text)
+        Assert.Equal(oldCsv, Find(Of TextBox)(form, "txtVacPath").Text)
+        Assert.Equal(newCsv, Find(Of TextBox)(form, "TxtAgencyPath").Text)
+        Assert.StartsWith("Warning: The file was last modified on " & Date.Today.AddDays(-90).ToShortDateString(), Find(Of Label)(form, "lblVacWarn").Text)
+        Assert.Equal("", Find(Of Label)(form, "lblAgWarn").Text)
+    End Sub
+
+    ' Z2
+    <Fact>
+    Public Sub SubmitWritesOneFileForCheckedLocationsWithTheirVacanciesAndAgencyStaff()
+        Dim vacancies = IO.Path.Combine(folder, "vacancies.csv")
+        Dim agency = IO.Path.Combine(folder, "agency.csv")
+        File.WriteAllText(vacancies, "Loc,Post,Subject,Tenure,Filled,Advertised" & vbLf & "A01,TCH,MAT,P,N,Y" & vbLf & "A02,TA,ENG,T,Y,N" & vbLf & "B09,HT,ART,P,N,N" & vbLf)
+        File.WriteAllText(agency, "Loc,Category,Count" & vbLf & "A01,TA,2" & vbLf & "B09,TCH,5" & vbLf)
+        Dim form = OpenSubmit()
+        Find(Of TextBox)(form, "txtVacPath").Text = vacancies
+        Find(Of TextBox)(form, "TxtAgencyPath").Text = agency
+
+        Dim dialogs = Submit(form, folder, "A01", "A02")
+
+        Assert.Single(dialogs)   ' the confirmation only
+        Assert.Equal("Process Completed Successfully", Status(form))
+        Dim doc = Saved(IO.Path.Combine(folder, "A01_A02 - School Workforce Census.xml"))
+        Assert.Equal({"Smith", "Jones"}, Surnames(doc))
+        Assert.Equal({"TCH", "TA"}, doc.SelectNodes("Message/School/Vacancies/Vacancy/VacancyPost").Cast(Of XmlNode).Select(Function(n) n.InnerText))
+        Assert.Equal({"TA"}, doc.SelectNodes("Message/School/StaffInformation/AgencyTPsupport/AgencyTPsupportCount/AgencyTPsupportCategory").Cast(Of XmlNode).Select(Function(n) n.InnerText))
+        Assert.Equal("4001", doc.SelectSingleNode("Message/Header/Source/Estab").InnerText)
+        ' CleanseSubmissionXml removes the elements used only inside the program.
+        For Each internal In {"DateStartAge", "ContractSeqId", "WTEFactor", "WTEOperator", "CensusYear", "ContractStatus"}
+            Assert.Empty(doc.GetElementsByTagName(internal).Cast(Of XmlNode))
+        Next
+        Assert.Single(Directory.GetFiles(folder, "*.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub SubmitNamesTheFileAfterTheOneCheckedLocation()
+        Dim form = OpenSubmit()
+        Submit(form, folder, "A02")
+        Assert.Equal({"Jones"}, Surnames(Saved(IO.Path.Combine(folder, "A02 - School Workforce Census.xml"))))
+    End Sub
+
+    <Fact>
+    Public Sub SubmitRefusesLocationsOfDifferentEstablishments()
+        TestDatabase.Exec("UPDATE PNLLOCS SET ESTABLISHMENT = '4002' WHERE CODE_ID = 'A02'")
+        Dim form = OpenSubmit()
+        Dim dialogs = Submit(form, folder, "A01", "A02")
+        Assert.Contains(dialogs, Function(d) d.Contains("Please ensure multiple selected locations relate to one establishment number"))
+        Assert.Empty(Directory.GetFiles(folder, "*.xml"))
+    End Sub
+
+    ' With no location checked the given establishment check looks for code_id IN ('') and finds
+    ' none, so the form refuses before its one-file-per-location branch.
+    <Fact>
+    Public Sub SubmitWithNoLocationCheckedIsRefusedByTheEstablishmentCheck()
+        Dim form = OpenSubmit()
+        Dim dialogs = Submit(form, folder)
+        Assert.Contains(dialogs, Function(d) d.Contains("Please ensure selected location has an establishment number"))
+        Assert.Empty(Directory.GetFiles(folder, "*.xml"))
+    End Sub
+
+    ' Z3, opened from the submit screen's Select Query button.
+    <Fact>
+    Public Sub SelectQueryListsSavedQueriesShowsRowsAndReturnsTheChoice()
+        Dim form = OpenSubmit()
+        Dim names As String() = Nothing, rows As Integer = 0
+        Answering(Sub() Find(Of Button)(form, "btnSelectQuery").PerformClick(),
+                  Sub(dialog)
+                      Dim combo = Find(Of ComboBox)(dialog, "cboQuerySelect")
+                      names = combo.Items.Cast(Of Object).Select(Function(i) combo.GetItemText(i)).ToArray()
+                      combo.SelectedValue = "QWOM"
+                      rows = Find(Of DataGridView)(dialog, "grdQuery").Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
+                      Find(Of Button)(dialog, "btnSelect").PerformClick()
+                  End Sub)
+        Assert.Equal({"All staff", "Women"}, names)
+        Assert.Equal(3, rows)   ' Alice, Carol, Eve
+        Assert.Equal("Women", Find(Of Label)(form, "lblQualQuery").Text)
+        Assert.Equal("QWOM", JSLibrary.HRDataFunctions.gGetParameter("UK", "ADM", "SWFCQUERY", "", ""))
+
+        Using dialog As New frmSelectQuery
+            Answering(Sub() dialog.ShowDialog(), Click("No Query"))
+            Assert.Equal("", dialog.SelectedQuery)
+        End Using
+    End Sub
+
+    ' Z11
+    <Fact>
+    Public Sub AddToAttachmentsStoresTheCensusXmlOnTheEmployee()
+        Dim dialogs = Answering(Sub() Call New XMLCreator().subAddToAttachments("E001", "A01"), Click("OK"))
+        Assert.Empty(dialogs)
+        Dim rows = SqlServer.Database.Query(JSLibrary.HRGlobalVariables.CONNECTION_STRING(""), "SELECT NAME, DATA FROM ADMATTACH WHERE EMP_ID = ? AND ACTIVITY = 'PNLEMPMST'", "E001")
+        Assert.Equal(1, rows.Rows.Count)
+        Assert.EndsWith("School Workforce Census.xml", CStr(rows.Rows(0)("NAME")))
+        Dim doc As New XmlDocument
+        doc.Load(New MemoryStream(Convert.FromBase64String(CStr(rows.Rows(0)("DATA")))))
+        Assert.Equal({"Smith"}, Surnames(doc))
+    End Sub
+
+    ' Z12
+    <Fact>
+    Public Sub GenerateSWFCTransformsTheHRTables()
+        Directory.CreateDirectory("C:/temp")   ' where it saves its input, C:\temp\myTemplate.xml (under Mono: in the working folder)
+        Dim doc = XMLSync.GenerateSWFC(Template())
+        Assert.Equal("SWFCDataSet", doc.DocumentElement.Name)
+        Assert.Equal({"E001", "E002", "E003", "E004", "E005"}, doc.SelectNodes("SWFCDataSet/PNLEMPMST/EMP_ID").Cast(Of XmlNode).Select(Function(n) n.InnerText))
+        Assert.Equal("SICK", doc.SelectSingleNode("SWFCDataSet/PNLEMPMST[EMP_ID='E001']/PNLEMPABS/ABSENT_ID").InnerText)
+        Assert.True(File.Exists("C:/temp/myTemplate.xml"))
+    End Sub
+
+    ' Builds the return as the forms do, failing on any message the build shows.
+    Private Shared Function Census(creator As XMLCreator, location As String, Optional query As String = "", Optional includeBlanks As Boolean = False) As XmlDocument
+        Dim doc As XmlDocument = Nothing
+        Assert.Empty(Answering(Sub() doc = creator.Load(Template(), "", "", location, query, includeBlanks), Click("OK")))
+        Return doc
+    End Function
+
+    ' Rules: who is in the return.
+    <Fact>
+    Public Sub LeaversNewStartersAndUnsubmittedStaffAreLeftOut()
+        Dim creator As New XMLCreator
+        Assert.Equal({"Smith"}, Surnames(Census(creator, "A01")))   ' not Old (left 31/07/2024), Gone (N) or New (starts 01/12/2025)
+        Assert.Equal(New Dictionary(Of String, String) From {{"E004", "Dan Gone"}}, creator.NotInReport)
+    End Sub
+
+    <Fact>
+    Public Sub QualifyingQueryIsNarrowedToTheChosenLocations()
+        Assert.Equal({"Jones"}, Surnames(Census(New XMLCreator, "A02", "QALL")))
+        Assert.Equal({"Smith"}, Surnames(Census(New XMLCreator, "A01,A02", "QWOM")))
+    End Sub
+
+    <Fact>
+    Public Sub BlankElementsAreRemovedUnlessIncluded()
+        Assert.Empty(Census(New XMLCreator, "A01").SelectNodes("//QTSRoute").Cast(Of XmlNode))
+        Assert.Single(Census(New XMLCreator, "A01", "", True).SelectNodes("//QTSRoute").Cast(Of XmlNode))
+    End Sub
+End Class

@@ -1,0 +1,75 @@
+' Issue 3: the given repositories' own SQL on a fresh stand-in database (stubs/SqlServer).
+Imports EldeTec
+Imports JSLibrary
+
+Public Class DatabaseTests
+
+    Private Shared Function Employee(id As String, start As String, finish As String, exclude As String) As FEWEmployee
+        Return New FEWEmployee With {.emp_id = id, .emp_start_date = start, .emp_end_date = finish,
+            .updated_on = "2024-09-20 14:05:06", .exclude_submission = exclude, .completion_status = "0"}
+    End Function
+
+    <Fact>
+    Public Sub AddThenFindByIdGivesBackFormattedDates()
+        TestDatabase.Fresh()
+        Dim repository As New EmployeeRepository()
+        Assert.True(repository.Add(Employee("E1", "2024-09-15", "", "0")))
+
+        Dim found = repository.FindById("E1")
+
+        Assert.Equal("E1", found.emp_id)
+        Assert.Equal("2024-09-15", found.emp_start_date_formatted)
+        Assert.Equal("20/09/2024 14:05:06", found.updated_on_formatted)
+        Assert.True(repository.Exists("E1"))
+        Assert.Null(repository.FindById("E2"))
+    End Sub
+
+    <Fact>
+    Public Sub GetAllKeepsStaffEmployedInTheYearAndNotExcluded()
+        TestDatabase.Fresh()
+        Dim repository As New EmployeeRepository()
+        repository.Add(Employee("STAYS", "2023-01-15", "", "0"))
+        repository.Add(Employee("LEFTINYEAR", "2023-01-15", "2024-12-15", "0"))
+        repository.Add(Employee("LEFTBEFORE", "2023-01-15", "2024-06-30", "0"))
+        repository.Add(Employee("STARTSAFTER", "2025-09-15", "", "0"))
+        repository.Add(Employee("EXCLUDED", "2023-01-15", "", "1"))
+        TestDatabase.Exec("INSERT INTO PNLEMPFEW (variation_id, emp_id, emp_start_date) VALUES (?, ?, ?)", HRGlobalVariables.VARIATION_ID(), "NOFLAG", "2024-02-01")
+
+        ' The academic year 2024/25 as the checks ask for it: started by 31 Jul 2025, not left before 1 Aug 2024.
+        Dim ids = repository.GetAll(New DateTime(2025, 7, 31), New DateTime(2024, 8, 1)).Select(Function(e) e.emp_id).OrderBy(Function(s) s).ToList()
+
+        Assert.Equal({"LEFTINYEAR", "NOFLAG", "STAYS"}, ids)
+    End Sub
+
+    <Fact>
+    Public Sub XRefGetAllReturnsTheVariationsCodesByDescription()
+        TestDatabase.Fresh()
+        Dim sql = "INSERT INTO PNLFEWGEN (variation_id, code_id, description) VALUES (?, ?, ?)"
+        TestDatabase.Exec(sql, HRGlobalVariables.VARIATION_ID(), "2", "Male")
+        TestDatabase.Exec(sql, HRGlobalVariables.VARIATION_ID(), "1", "Female")
+        TestDatabase.Exec(sql, "OTHER", "9", "Another company's code")
+
+        Dim codes = New XRefEntityRepository().GetAll("PNLFEWGEN")
+
+        Assert.Equal({"Female", "Male"}, codes.Select(Function(c) c.description))
+        Assert.Equal({"1", "2"}, codes.Select(Function(c) c.code_id))
+    End Sub
+
+    <Fact>
+    Public Sub DfeProgrammeExistsOnlyForAStoredMapId()
+        TestDatabase.Fresh()
+        Dim repository As New EmployeeDfeProgrammeRepository()
+        Assert.True(repository.Add(New FEWEmployeeDfeProgramme With {.map_id = "41", .emp_id = "E1", .dfe_prog_id = "03"}))
+
+        Assert.True(repository.Exists(New FEWEmployeeDfeProgramme With {.map_id = "41", .emp_id = "E1"}))
+        Assert.False(repository.Exists(New FEWEmployeeDfeProgramme With {.map_id = "42", .emp_id = "E1"}))
+    End Sub
+
+    <Fact>
+    Public Sub NextSequenceValueIsGreater()
+        TestDatabase.Fresh()
+        Dim first = HRDataFunctions.SEQ_ID("", "EVENT")
+        Dim second = HRDataFunctions.SEQ_ID("", "EVENT")
+        Assert.True(CLng(second) > CLng(first))
+    End Sub
+End Class
