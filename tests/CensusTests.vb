@@ -186,14 +186,12 @@ Public Class CensusTests
         Assert.Empty(Directory.GetFiles(folder, "*.xml"))
     End Sub
 
-    ' With no location checked the given establishment check looks for code_id IN ('') and finds
-    ' none, so the form refuses before its one-file-per-location branch.
     <Fact>
-    Public Sub SubmitWithNoLocationCheckedIsRefusedByTheEstablishmentCheck()
+    Public Sub SubmitWithNoLocationCheckedWritesOneFilePerLocation()
         Dim form = OpenSubmit()
-        Dim dialogs = Submit(form, folder)
-        Assert.Contains(dialogs, Function(d) d.Contains("Please ensure selected location has an establishment number"))
-        Assert.Empty(Directory.GetFiles(folder, "*.xml"))
+        Submit(form, folder)
+        Assert.Equal({"Smith"}, Surnames(Saved(IO.Path.Combine(folder, "A01 - School Workforce Census.xml"))))
+        Assert.Equal({"Jones"}, Surnames(Saved(IO.Path.Combine(folder, "A02 - School Workforce Census.xml"))))
     End Sub
 
     ' Z3, opened from the submit screen's Select Query button.

@@ -39,7 +39,7 @@ Public Class frmSubmitWFC
                 Exit Sub
             End If
 
-            If Not VerifyLocationEstablishmentsAlign() Then
+            If SelectedLocations <> "" AndAlso Not VerifyLocationEstablishmentsAlign() Then
                 ' A comma means more than one location was checked, which selects the
                 ' multi-location message.
                 If SelectedLocations.Contains(",") Then

@@ -7,7 +7,6 @@ Imports System.ComponentModel
 Namespace Infragistics.Win
 
     Public Enum DefaultableBoolean
-        [Default]
         [True]
         [False]
     End Enum
@@ -17,7 +16,6 @@ End Namespace
 Namespace Infragistics.Win.UltraWinExplorerBar
 
     Public Enum GroupStyle
-        [Default]
         ControlContainer
     End Enum
 

@@ -45,11 +45,14 @@ Namespace JSDesktopV2
             Console.WriteLine("Report written to " & file)
 
             Text = "Report written to " & file
-            Size = New Size(800, 500)
             Owner = frmMain.Running
-            Controls.Add(New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .Dock = DockStyle.Fill, .Font = New Font(FontFamily.GenericMonospace, 9), .Text = report.ToString()})
+            Size = New Size(900, 500)
+            StartPosition = FormStartPosition.CenterScreen
+            Dim box As New TextBox With {.Multiline = True, .ReadOnly = True, .WordWrap = False, .ScrollBars = ScrollBars.Both, .Dock = DockStyle.Fill, .Font = New Font(FontFamily.GenericMonospace, 9), .Text = report.ToString()}
+            Controls.Add(box)
             Controls.Add(New Label With {.Dock = DockStyle.Top, .Text = "Written to " & file})
             Show()
+            box.Select(0, 0)
         End Sub
     End Class
 End Namespace

@@ -87,7 +87,7 @@ Namespace JSDesktopV2
                 Next
             End If
             Dim window As New Form With {.Text = caption & " - " & table & " - employee " & empId, .Owner = Me, .Size = New Size(900, 300), .StartPosition = FormStartPosition.Manual, .Location = Location + New Size(60, 160)}
-            window.Controls.Add(New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .DataSource = rows, .Name = "grdRecord"})
+            window.Controls.Add(New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False, .DataSource = rows, .Name = "grdRecord"})
             window.Show()
             Return window
         End Function
