@@ -143,8 +143,7 @@ Partial Public Class SWFCErrorReport
         Dim numChapters As Integer
 
         ' Fields can only be appended while the recordset is closed, so these definitions must
-        ' come before Open. Running this a second time on the same recordset would try to append
-        ' the same field names again.
+        ' come before Open, so each run starts a new recordset.
         LatestDataRecordset = New Recordset : LatestDataRecordset.Fields.Append("SWFC_ID", DataTypeEnum.adInteger, 100, FieldAttributeEnum.adFldUpdatable)
         ' The text columns hold at most 200 characters. The longest description here is under 100,
         ' but a longer code or description from the lookups would not fit.

@@ -556,7 +556,7 @@ Partial Public Class SWFCErrorReport
 
             OpenedForm = WFCdata.fncGetForm("frmPrintSelection", GlobalEnvironment.mobjEnvironment)
             ' print rteports
-            'CreateSummaryData()
+            CreateSummaryData()
             OpenedForm.XMLReport(ReportParams, LatestDataXML)
             ' This is reached only when every step above succeeds.
             If WFCdata.GetType().IsCOMObject Then Call System.Runtime.InteropServices.Marshal.FinalReleaseComObject(WFCdata)
