@@ -87,9 +87,9 @@ Namespace JSLibrary
             Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Resources", name)
         End Function
 
-        ''' <summary>Shows a message box (see JSMessage.CallHandler for the HR_MESSAGE_ANSWER setting).</summary>
+        ''' <summary>Shows a message box.</summary>
         Public Sub gsubMessage(ByVal text As String, ByVal title As String, ByVal style As MsgBoxStyle)
-            If JSMessage.CallHandler.AutoAnswer(title, text) = DialogResult.None Then MsgBox(text, style, title)
+            MsgBox(text, style, title)
         End Sub
 
         ''' <summary>Gives a form the desktop's form icon (the form-icon setting).</summary>

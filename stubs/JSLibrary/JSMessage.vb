@@ -1,7 +1,5 @@
 ' Stand-in for the HR desktop's message library (JSMessage): JSMsg shows a message window and
 ' returns it, so the caller reads the user's answer from its DialogResult.
-' Setting HR_MESSAGE_ANSWER (Yes, No or OK) answers every message without showing it (the text goes
-' to standard error): unattended runs and tests use it.
 Namespace JSMessage
 
     Public Class ErrorCode
@@ -24,21 +22,8 @@ Namespace JSMessage
         Public Shared Function JSMsg(ByVal code As ErrorCode.ErrorCodes, ByVal message As String, ByVal caption As String, ByVal title As String, ByVal a As Object, ByVal b As Object) As Form
             If message = "" AndAlso code = ErrorCode.ErrorCodes.HRInvalidPath Then message = "The path is not valid."
             Dim window As New MessageWindow(code, message, caption, title)
-            Dim answer = AutoAnswer(title, message)
-            If answer = DialogResult.None Then
-                window.ShowDialog()
-            Else
-                window.DialogResult = If(code = ErrorCode.ErrorCodes.HRYesNoQuestion, answer, DialogResult.OK)
-            End If
+            window.ShowDialog()
             Return window
-        End Function
-
-        ''' <summary>The HR_MESSAGE_ANSWER setting's answer (the message is written to standard error); None when unset.</summary>
-        Friend Shared Function AutoAnswer(ByVal title As String, ByVal message As String) As DialogResult
-            Dim setting = Environment.GetEnvironmentVariable("HR_MESSAGE_ANSWER")
-            If String.IsNullOrEmpty(setting) Then Return DialogResult.None
-            Console.Error.WriteLine("Message [" & title & "] " & message & " -> " & setting)
-            Return CType([Enum].Parse(GetType(DialogResult), setting, True), DialogResult)
         End Function
 
         Private Class MessageWindow

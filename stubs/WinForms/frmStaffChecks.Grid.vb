@@ -1,3 +1,4 @@
+' Stand-in for Windows' DataGridView behaviour off Windows: compiled into the FE part under Mono only.
 ''' <summary>
 ''' Under Mono the DataGridView drops the last row added to a bound table while it shows its
 ''' new-row line, and leaves blank rows behind after a filter. The error grid is read-only, so it
