@@ -10,7 +10,7 @@ Public Class CheckDataTests
     Implements IDisposable
 
     Private ReadOnly Year As Integer = Today.Year
-    Private ReadOnly Boxes As New MessageBoxes
+    Private ReadOnly Boxes As New ModalWindows
     Private Desktop As JSDesktopV2.frmMain
     Private Screen As Form
 
@@ -286,10 +286,6 @@ Public Class CheckDataTests
         Exec("INSERT INTO PNLEMPMSTX (VARIATION_ID, EMP_ID, SUBMIT_SIR_RETURN) VALUES (?, ?, 'N')", Variation, id)
     End Sub
 
-    Private Sub Exec(sql As String, ParamArray values() As Object)
-        TestDatabase.Exec(sql, values)
-    End Sub
-
     Private Function Query(sql As String) As DataTable
         Return SqlServer.Database.Query(HRGlobalVariables.CONNECTION_STRING(""), sql)
     End Function
@@ -371,27 +367,4 @@ Public Class CheckDataTests
     Private Shared Sub Raise(control As Control, handler As String, e As EventArgs)
         control.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {e})
     End Sub
-
-    ' Answers the message boxes and dialogs the code raises with MsgBox/ShowDialog while a test
-    ' runs (they would wait for a user): message boxes are noted and closed; OnDialog may handle
-    ' any other modal window (returning True), and the rest are noted and closed.
-    Private Class MessageBoxes
-        Implements IDisposable
-        Public ReadOnly Messages As New List(Of String)
-        Public OnDialog As Func(Of Form, Boolean)
-        Private WithEvents Ticker As New Timer With {.Interval = 100, .Enabled = True}
-
-        Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
-            For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToArray()
-                If OnDialog IsNot Nothing AndAlso OnDialog(dialog) Then Continue For
-                Dim text = dialog.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-                Messages.Add(dialog.Text & ": " & If(text Is Nothing, "", CStr(text.GetValue(dialog))))
-                dialog.Close()
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Ticker.Dispose()
-        End Sub
-    End Class
 End Class

@@ -42,34 +42,14 @@ Public Class DesktopTests
         TestDatabase.Fresh()
         TestDatabase.Exec("INSERT INTO ADMGRIDH (CODE_ID, DESCRIPTION, QUERY_TYPE, GROUP_CODE) VALUES ('QBAD', 'Broken', 'Q', 'HR')")
         TestDatabase.Exec("INSERT INTO ADMSQL (QUERY_ID, STATEMENT) VALUES ('QBAD', 'SELECT EMP_ID FROM NO_SUCH_TABLE')")
-        Using answers As New Messages
+        Using answers As New ModalWindows
             Dim dialog = Desktop.OpenForm("ZalraBex", "frmSelectQuery")
             Application.DoEvents()
-            Assert.Contains(answers.Seen, Function(m) m.StartsWith("The saved query QBAD could not be run"))
-            Assert.Contains(answers.Seen, Function(m) m.Contains("Could not load query"))
+            Assert.Contains(answers.Messages, Function(m) m.StartsWith("The saved query QBAD could not be run"))
+            Assert.Contains(answers.Messages, Function(m) m.Contains("Could not load query"))
             Assert.Equal(0, FEWData.Ctl(Of DataGridView)(dialog, "grdQuery").Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
         End Using
     End Sub
-
-    ' Closes every modal window the code opens (message boxes and the desktop's message windows),
-    ' keeping its text: the message box's, or its labels' joined.
-    Private Class Messages
-        Implements IDisposable
-        Public ReadOnly Seen As New List(Of String)
-        Private WithEvents Ticker As New Timer With {.Interval = 100, .Enabled = True}
-
-        Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
-            For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
-                Dim text = dialog.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-                Seen.Add(If(text Is Nothing, String.Join(" ", dialog.Controls.OfType(Of Label)().Select(Function(l) l.Text)), CStr(text.GetValue(dialog))))
-                dialog.Close()
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Ticker.Dispose()
-        End Sub
-    End Class
 
     ' FEW Checks opened in the desktop and run for the seeded year: Bob (E002) fails two rules.
     Private Function CheckedStaff() As Form

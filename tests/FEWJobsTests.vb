@@ -133,7 +133,7 @@ Public Class FEWJobsTests
 
     <Fact>
     Public Sub E7_FilterNarrowsTheRowsAndClearRestoresThem()
-        FEWData.Exec("UPDATE pnlempfew SET campus_id = '' WHERE emp_id = 'E001'")
+        TestDatabase.Exec("UPDATE pnlempfew SET campus_id = '' WHERE emp_id = 'E001'")
         Dim f = Open(Of frmStaffChecks)()
         RunCheck(f)
         FEWData.Ctl(Of TextBox)(f, "txtFilterSurname").Text = "Jon"
@@ -229,10 +229,6 @@ Friend Module FEWData
     Public ReadOnly Property Year As Integer = Date.Today.Year - 1
 
     Public ReadOnly CodeListTables As String() = {"PNLFEWROL", "PNLFEWSUBROLE", "PNLFEWSUBTAUGHT", "PNLFEWFEDUR", "PNLFEWPOSDUR", "PNLFEWGEN", "PNLFEWETHN", "PNLFEWDISAB", "PNLFEWNUMCONTRACTS", "PNLFEWREASONLEAVE", "PNLFEWCONTYPE", "PNLFEWHIGHQUAL", "PNLFEWHIGHQUALENGLISH", "PNLFEWHIGHQUALMATHS", "PNLFEWHIGHTEACHQUAL", "PNLFEWQUALFUND", "PNLFEWTEACHSTATUS", "PNLFEWEXPDURATION", "PNLFEWEXP", "PNLFEWDFEPROG"}
-
-    Public Sub Exec(sql As String, ParamArray values() As Object)
-        TestDatabase.Exec(sql, values)
-    End Sub
 
     Public Function Scalar(sql As String) As String
         Dim t = SqlServer.Database.Query("Provider=SQLOLEDB;Data Source=" & TestDatabase.Path, sql)

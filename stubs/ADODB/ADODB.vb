@@ -5,6 +5,7 @@ Imports System.ComponentModel
 Imports System.Xml
 
 <Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JSLibrary")>
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JSDesktopV2")>
 
 Namespace ADODB
 

@@ -74,25 +74,10 @@ Namespace JSDesktopV2
             Return result
         End Function
 
-        ''' <summary>The rows as an ADO recordset (whole numbers stay numbers, the rest is text), saved as ADO XML.</summary>
+        ''' <summary>The rows as an ADO recordset saved as ADO XML.</summary>
         Private Shared Function AdoXml(rows As DataTable) As String
             Dim rs As New ADODB.Recordset
-            For Each column As DataColumn In rows.Columns
-                If {GetType(Integer), GetType(Long), GetType(Short)}.Contains(column.DataType) Then
-                    rs.Fields.Append(column.ColumnName, ADODB.DataTypeEnum.adInteger, 4, ADODB.FieldAttributeEnum.adFldUpdatable)
-                Else
-                    Dim size = rows.Rows.Cast(Of DataRow).Select(Function(r) r(column).ToString().Length).DefaultIfEmpty(0).Max()
-                    rs.Fields.Append(column.ColumnName, ADODB.DataTypeEnum.adVarChar, Math.Max(size, 1), ADODB.FieldAttributeEnum.adFldUpdatable)
-                End If
-            Next
-            rs.Open()
-            For Each row As DataRow In rows.Rows
-                rs.AddNew()
-                For Each column As DataColumn In rows.Columns
-                    rs.Fields(column.ColumnName).Value = row(column)
-                Next
-                rs.Update()
-            Next
+            rs.Load(rows)
             Dim stream As New ADODB.Stream
             rs.Save(stream, ADODB.PersistFormatEnum.adPersistXML)
             Return stream.ReadText()
