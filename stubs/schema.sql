@@ -1,6 +1,6 @@
 -- Stand-in database schema: the HR tables the parts read and write, in types SQL Server also takes.
 
--- Helper A's tables (gaps-001 §13.2, gaps-002 §5). Dates are date/datetime, flags bit, pay and
+-- The HR and FEW tables the parts read and write. Dates are date/datetime, flags bit, pay and
 -- hours numeric; codes are text. SQLite keeps dates as 'yyyy-MM-dd[ HH:mm:ss]' text.
 
 -- HR employee records (001 census, 002 HR details).
@@ -16,7 +16,7 @@ CREATE TABLE PNLEMPSWCERR (VARIATION_ID varchar(10) NOT NULL, EMP_ID varchar(20)
 -- Controls, saved queries and grids.
 CREATE TABLE ADMCNTRL (VARIATION_ID varchar(10) NOT NULL, MODULE_ID varchar(10), PARAM_ID varchar(30) NOT NULL, PARAM_VALUE nvarchar(500));
 CREATE TABLE ADMSQL (QUERY_ID varchar(30) NOT NULL PRIMARY KEY, DESCRIPTION nvarchar(200), STATEMENT nvarchar(4000));
-CREATE TABLE ADMGRIDH (CODE_ID varchar(30) NOT NULL PRIMARY KEY, DESCRIPTION nvarchar(200));
+CREATE TABLE ADMGRIDH (CODE_ID varchar(30) NOT NULL PRIMARY KEY, DESCRIPTION nvarchar(200), QUERY_TYPE varchar(10), GROUP_CODE varchar(30));
 
 -- HR code lists (001), each variation_id, code_id, u_version, description, note_id, use_status_id
 -- plus the columns the code reads.
@@ -68,7 +68,7 @@ CREATE TABLE PNLFEWEXPDURATION (variation_id varchar(10) NOT NULL, code_id varch
 CREATE TABLE PNLFEWEXP (variation_id varchar(10) NOT NULL, code_id varchar(10) NOT NULL, u_version varchar(10), description nvarchar(200), note_id varchar(20), use_status_id varchar(10), PRIMARY KEY (variation_id, code_id));
 CREATE TABLE PNLFEWDFEPROG (variation_id varchar(10) NOT NULL, code_id varchar(10) NOT NULL, u_version varchar(10), description nvarchar(200), note_id varchar(20), use_status_id varchar(10), PRIMARY KEY (variation_id, code_id));
 
--- Helper B's tables (desktop library stand-in, stubs/JSLibrary/Data.vb): sequences, parameters,
+-- The desktop library's tables (stubs/JSLibrary/Data.vb): sequences, parameters,
 -- users' selections, attachments, payroll templates and pay periods.
 CREATE TABLE ADMSEQ (SEQ_PREFIX varchar(10) NOT NULL, SEQ_NAME varchar(30) NOT NULL, SEQ_VALUE int NOT NULL, PRIMARY KEY (SEQ_PREFIX, SEQ_NAME));
 CREATE TABLE ADMPARAM (VARIATION_ID varchar(10) NOT NULL, SCOPE_ID varchar(10) NOT NULL, MODULE_ID varchar(10) NOT NULL, PARAM_ID varchar(30) NOT NULL, PARAM_VALUE varchar(500) NULL, PRIMARY KEY (VARIATION_ID, SCOPE_ID, MODULE_ID, PARAM_ID));
@@ -77,12 +77,7 @@ CREATE TABLE ADMATTACH (VARIATION_ID varchar(10) NOT NULL, ACTIVITY varchar(30) 
 CREATE TABLE PAYEMPMST (VARIATION_ID varchar(10) NOT NULL, EMP_ID varchar(20) NOT NULL, TEMPLATE_ID varchar(10) NOT NULL);
 CREATE TABLE PAYPERIODS (VARIATION_ID varchar(10) NOT NULL, TEMPLATE_ID varchar(10) NOT NULL, PERIOD_ID varchar(6) NOT NULL, START_DATE date NOT NULL, END_DATE date NOT NULL);
 
--- Helper D's tables (002 XRefEntities): the HR code lists behind PNLEMPMST.sex_id and
--- PNLEMPA75.disability_id, which the code reads but names nowhere.
+-- The HR code lists behind PNLEMPMST.sex_id and PNLEMPA75.disability_id (002's XRefEntities),
+-- which the code reads but names nowhere.
 CREATE TABLE PNLSEX (variation_id varchar(10) NOT NULL, code_id varchar(10) NOT NULL, u_version varchar(10), description varchar(200), note_id varchar(20), use_status_id varchar(10), PRIMARY KEY (variation_id, code_id));
 CREATE TABLE PNLDISABILITY (variation_id varchar(10) NOT NULL, code_id varchar(10) NOT NULL, u_version varchar(10), description varchar(200), note_id varchar(20), use_status_id varchar(10), PRIMARY KEY (variation_id, code_id));
-
--- Helper E's columns (desktop stand-in, stubs/JSDesktopV2, Xml.QueryList/QueryById): a saved
--- query's type (QueryList's second argument, Q for the qualifying queries) and its group.
-ALTER TABLE ADMGRIDH ADD QUERY_TYPE varchar(10);
-ALTER TABLE ADMGRIDH ADD GROUP_CODE varchar(30);

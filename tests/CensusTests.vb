@@ -225,7 +225,7 @@ Public Class CensusTests
         Assert.Empty(dialogs)
         Dim rows = SqlServer.Database.Query(JSLibrary.HRGlobalVariables.CONNECTION_STRING(""), "SELECT NAME, DATA FROM ADMATTACH WHERE EMP_ID = ? AND ACTIVITY = 'PNLEMPMST'", "E001")
         Assert.Equal(1, rows.Rows.Count)
-        Assert.EndsWith("School Workforce Census.xml", CStr(rows.Rows(0)("NAME")))
+        Assert.Matches(" - \d{6} School Workforce Census\.xml$", CStr(rows.Rows(0)("NAME")))
         Dim doc As New XmlDocument
         doc.Load(New MemoryStream(Convert.FromBase64String(CStr(rows.Rows(0)("DATA")))))
         Assert.Equal({"Smith"}, Surnames(doc))

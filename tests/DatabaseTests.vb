@@ -1,4 +1,4 @@
-' Issue 3: the given repositories' own SQL on a fresh stand-in database (stubs/SqlServer).
+' The given repositories' own SQL on a fresh stand-in database (stubs/SqlServer).
 Imports EldeTec
 Imports JSLibrary
 

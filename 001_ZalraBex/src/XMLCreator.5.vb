@@ -281,12 +281,12 @@ Partial Public Class XMLCreator
             Dim localPath As String = ""
 
             If location.Length < 1 Then
-                localPath = String.Format("{0:MMddyy - HHmmSS}", DateTime.Now)
+                localPath = String.Format("{0:MMddyy - HHmmss}", DateTime.Now)
             Else
 
                 ' When a location is given, its output name goes in front of the timestamp in the
                 ' attachment name.
-                localPath = Helper.GetLocationForOutput(location) & " " & String.Format("{0:MMddyy - HHmmSS}", DateTime.Now)
+                localPath = Helper.GetLocationForOutput(location) & " " & String.Format("{0:MMddyy - HHmmss}", DateTime.Now)
             End If
 
             ' Base64 lets the saved XML sit inside the data element without any escaping.

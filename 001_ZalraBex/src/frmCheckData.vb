@@ -211,8 +211,8 @@ Public Class frmCheckData
 
         Dim sql As String = "select code_id, description, swcabs_id from pnlabsent"
 
-        ' This runs only once, at load. A second call would re-add codes that are already in
-        ' AbsenceDict.
+        ' Loaded here at load, and again after the PNLABSENT maintenance closes, which first
+        ' clears AbsenceDict so the codes are not added twice.
         LoadRecordSetUpdateList(sql, "Absence")
         RefreshGrids()
 

@@ -17,9 +17,6 @@ Namespace SqlServer
         Private _connectionString As String = ""
         Friend ReadOnly Inner As New SqliteConnection()
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(connectionString As String)
             Me.ConnectionString = connectionString
         End Sub
@@ -111,9 +108,6 @@ Namespace SqlServer
 
         Private ReadOnly _inner As New SqliteCommand()
         Private _connection As SqlServerConnection
-
-        Public Sub New()
-        End Sub
 
         Public Sub New(sql As String)
             CommandText = sql
