@@ -64,15 +64,22 @@ Public Class FEWJobsTests
     End Sub
 
     <Fact>
-    Public Sub E3_DeleteRemovesTheRecordItsRolesAndProgrammes()
-        Dim f = Open(Of frmStaffData)()
-        Using answers As New DialogAnswers(DialogResult.Yes)
-            FEWData.Ctl(Of Button)(f, "btnDelete").PerformClick()
+    Public Sub E3_DeleteRemovesTheRecordItsRolesAndProgrammesAndTheDesktopStaysUp()
+        Using desktop As New JSDesktopV2.frmMain
+            desktop.Show()
+            desktop.SelectEmployee("E001", False)
+            Dim f = desktop.OpenForm("EldeTec", "frmStaffData")
+            Application.DoEvents()
+            Using answers As New DialogAnswers(DialogResult.Yes)
+                FEWData.Ctl(Of Button)(f, "btnDelete").PerformClick()
+            End Using
+            Application.DoEvents()
+            For Each table In {"pnlempfew", "pnlfewemprolmap", "pnlfewempdfemap"}
+                Assert.Equal("0", FEWData.Scalar("SELECT COUNT(*) FROM " & table & " WHERE emp_id = 'E001'"))
+            Next
+            Assert.True(desktop.Visible)
+            Assert.Equal(0, desktop.Controls.OfType(Of TabControl)().Single().TabCount)
         End Using
-        For Each table In {"pnlempfew", "pnlfewemprolmap", "pnlfewempdfemap"}
-            Assert.Equal("0", FEWData.Scalar("SELECT COUNT(*) FROM " & table & " WHERE emp_id = 'E001'"))
-        Next
-        Assert.False(f.Visible)
     End Sub
 
     <Fact>

@@ -55,7 +55,9 @@ Namespace JSDesktopV2
             page.Controls.Add(child)
             Tabs.TabPages.Add(page)
             Tabs.SelectedTab = page
-            AddHandler child.FormClosed, Sub() Tabs.TabPages.Remove(page)
+            ' The tab goes once the close is over: Mono's TabControl fails to paint when its selected
+            ' page is removed while the form in it is closing.
+            AddHandler child.FormClosed, Sub() BeginInvoke(New Action(Sub() Tabs.TabPages.Remove(page)))
             child.Show()
             page.Text = child.Text
             Return child
