@@ -31,6 +31,7 @@ Public Class FEWJobsTests
 
     <Fact>
     Public Sub E1_EmployeeScreenShowsHRDetailsAndSavedValues()
+        TestDatabase.Exec("UPDATE pnlempfew SET emp_end_date = '2026-07-31' WHERE emp_id = 'E001'")
         Dim f = Open(Of frmStaffData)()
         Assert.Equal("Ann", FEWData.Ctl(Of TextBox)(f, "txtFirstName").Text)
         Assert.Equal("Smith", FEWData.Ctl(Of TextBox)(f, "txtLastName").Text)
@@ -43,7 +44,11 @@ Public Class FEWJobsTests
         Assert.Equal("Teacher", FEWData.Ctl(Of ComboBox)(f, "cmbRole1").Text)
         Assert.Equal("Lecturer", FEWData.Ctl(Of ComboBox)(f, "cmbSubRole1").Text)
         Assert.Equal("30000", FEWData.Ctl(Of TextBox)(f, "txtAnnualSalary").Text)
-        Assert.Equal(New Date(2020, 9, 1), FEWData.Ctl(Of DateTimePicker)(f, "dtEmploymentStartDate").Value.Date)
+        For Each shown In {({"dtEmploymentStartDate", "01/09/2020"}), ({"dtEmploymentEndDate", "31/07/2026"})}
+            Dim picker = FEWData.Ctl(Of DateTimePicker)(f, shown(0))
+            Assert.Equal(shown(1), picker.Text)
+            Assert.True(picker.Checked)
+        Next
         Assert.Equal(1, FEWData.Ctl(Of ListBox)(f, "lstDFEProgrammes").Items.Count)
     End Sub
 
