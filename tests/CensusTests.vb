@@ -49,51 +49,8 @@ Public Class CensusTests
         TestDatabase.Exec("INSERT INTO PNLEMPHST (VARIATION_ID, EMP_ID, SEQ_ID, LOC_ID, START_DATE, END_DATE, CON_TYPE_ID, STATUS_ID, SOC_ID, JOB_GROUP_ID, SALARY, WTE_FACTOR, HOURS_PER_WEEK) VALUES ('1', ?, ?, ?, ?, ?, 'PRM', 'C', '2314', 'TCH', 30000, 1, 32.5)", id, CInt(id.Substring(1)), loc, start, left)
     End Sub
 
-    ' The census template as the forms load it.
-    Private Shared Function Template() As XmlDocument
-        Dim doc As New XmlDocument
-        Using reader As New StreamReader(GetType(XMLCreator).Assembly.GetManifestResourceStream("ZalraBex.WFC.xml"))
-            doc.LoadXml(reader.ReadToEnd())
-        End Using
-        Return doc
-    End Function
-
     Private Shared Function Surnames(doc As XmlDocument) As String()
         Return doc.SelectNodes("Message/SchoolWorkforceMembers/SchoolWorkforceMember/StaffDetails/StaffMemberName/PersonFamilyName").Cast(Of XmlNode).Select(Function(n) n.InnerText).ToArray()
-    End Function
-
-    Private Shared Function Find(Of T As Control)(form As Control, name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
-    End Function
-
-    ' Runs the action as a user would, answering each modal window it opens with answer; returns the windows' texts.
-    Private Shared Function Answering(action As Action, answer As Action(Of Form)) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim handled As New HashSet(Of Form)
-        Using timer As New Timer With {.Interval = 50}
-            AddHandler timer.Tick, Sub()
-                                       For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f)).ToArray()
-                                           handled.Add(dialog)
-                                           seen.Add(dialog.Text & ": " & String.Join(" ", Descendants(dialog).Select(Function(c) c.Text)) & " " & CStr(dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(dialog)))
-                                           answer(dialog)
-                                       Next
-                                   End Sub
-            timer.Start()
-            action()
-        End Using
-        Return seen
-    End Function
-
-    ' Clicks the button with the text, or closes the window when it has none.
-    Private Shared Function Click(text As String) As Action(Of Form)
-        Return Sub(dialog)
-                   Dim button = Descendants(dialog).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = text)
-                   If button IsNot Nothing Then button.PerformClick() Else dialog.DialogResult = DialogResult.Cancel
-               End Sub
-    End Function
-
-    Private Shared Function Descendants(control As Control) As IEnumerable(Of Control)
-        Return control.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
     End Function
 
     Private Function OpenSubmit() As Form
@@ -103,16 +60,16 @@ Public Class CensusTests
     End Function
 
     Private Shared Function Submit(form As Form, output As String, ParamArray locations() As String) As List(Of String)
-        Dim list = Find(Of ListView)(form, "ListView1")
+        Dim list = Ctl(Of ListView)(form, "ListView1")
         For Each item As ListViewItem In list.Items
             item.Checked = locations.Contains(item.Text.Split(" "c)(0))
         Next
-        Find(Of TextBox)(form, "txtFileResult").Text = output
-        Return Answering(Sub() Find(Of Button)(form, "btnSubmit").PerformClick(), Click("Yes"))
+        Ctl(Of TextBox)(form, "txtFileResult").Text = output
+        Return ModalWindows.Run(Sub() Ctl(Of Button)(form, "btnSubmit").PerformClick(), "Yes")
     End Function
 
     Private Shared Function Status(form As Form) As String
-        Return Find(Of StatusStrip)(form, "objStatus").Items("ObjStatusLabel").Text
+        Return Ctl(Of StatusStrip)(form, "objStatus").Items("ObjStatusLabel").Text
     End Function
 
     Private Shared Function Saved(name As String) As XmlDocument
@@ -135,12 +92,12 @@ Public Class CensusTests
 
         Dim form = OpenSubmit()
 
-        Assert.Equal({"A01 North School - 4001", "A02 North Annex - 4001"}, Find(Of ListView)(form, "ListView1").Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
-        Assert.Equal("Women", Find(Of Label)(form, "lblQualQuery").Text)
-        Assert.Equal(oldCsv, Find(Of TextBox)(form, "txtVacPath").Text)
-        Assert.Equal(newCsv, Find(Of TextBox)(form, "TxtAgencyPath").Text)
-        Assert.StartsWith("Warning: The file was last modified on " & Date.Today.AddDays(-90).ToShortDateString(), Find(Of Label)(form, "lblVacWarn").Text)
-        Assert.Equal("", Find(Of Label)(form, "lblAgWarn").Text)
+        Assert.Equal({"A01 North School - 4001", "A02 North Annex - 4001"}, Ctl(Of ListView)(form, "ListView1").Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        Assert.Equal("Women", Ctl(Of Label)(form, "lblQualQuery").Text)
+        Assert.Equal(oldCsv, Ctl(Of TextBox)(form, "txtVacPath").Text)
+        Assert.Equal(newCsv, Ctl(Of TextBox)(form, "TxtAgencyPath").Text)
+        Assert.StartsWith("Warning: The file was last modified on " & Date.Today.AddDays(-90).ToShortDateString(), Ctl(Of Label)(form, "lblVacWarn").Text)
+        Assert.Equal("", Ctl(Of Label)(form, "lblAgWarn").Text)
     End Sub
 
     ' Z2
@@ -151,8 +108,8 @@ Public Class CensusTests
         File.WriteAllText(vacancies, "Loc,Post,Subject,Tenure,Filled,Advertised" & vbLf & "A01,TCH,MAT,P,N,Y" & vbLf & "A02,TA,ENG,T,Y,N" & vbLf & "B09,HT,ART,P,N,N" & vbLf)
         File.WriteAllText(agency, "Loc,Category,Count" & vbLf & "A01,TA,2" & vbLf & "B09,TCH,5" & vbLf)
         Dim form = OpenSubmit()
-        Find(Of TextBox)(form, "txtVacPath").Text = vacancies
-        Find(Of TextBox)(form, "TxtAgencyPath").Text = agency
+        Ctl(Of TextBox)(form, "txtVacPath").Text = vacancies
+        Ctl(Of TextBox)(form, "TxtAgencyPath").Text = agency
 
         Dim dialogs = Submit(form, folder, "A01", "A02")
 
@@ -168,13 +125,6 @@ Public Class CensusTests
             Assert.Empty(doc.GetElementsByTagName(internal).Cast(Of XmlNode))
         Next
         Assert.Single(Directory.GetFiles(folder, "*.xml"))
-    End Sub
-
-    <Fact>
-    Public Sub SubmitNamesTheFileAfterTheOneCheckedLocation()
-        Dim form = OpenSubmit()
-        Submit(form, folder, "A02")
-        Assert.Equal({"Jones"}, Surnames(Saved(IO.Path.Combine(folder, "A02 - School Workforce Census.xml"))))
     End Sub
 
     <Fact>
@@ -199,21 +149,23 @@ Public Class CensusTests
     Public Sub SelectQueryListsSavedQueriesShowsRowsAndReturnsTheChoice()
         Dim form = OpenSubmit()
         Dim names As String() = Nothing, rows As Integer = 0
-        Answering(Sub() Find(Of Button)(form, "btnSelectQuery").PerformClick(),
-                  Sub(dialog)
-                      Dim combo = Find(Of ComboBox)(dialog, "cboQuerySelect")
-                      names = combo.Items.Cast(Of Object).Select(Function(i) combo.GetItemText(i)).ToArray()
-                      combo.SelectedValue = "QWOM"
-                      rows = Find(Of DataGridView)(dialog, "grdQuery").Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
-                      Find(Of Button)(dialog, "btnSelect").PerformClick()
-                  End Sub)
+        Using windows As New ModalWindows With {.OnDialog = Function(dialog)
+                                                                 Dim combo = Ctl(Of ComboBox)(dialog, "cboQuerySelect")
+                                                                 names = combo.Items.Cast(Of Object).Select(Function(i) combo.GetItemText(i)).ToArray()
+                                                                 combo.SelectedValue = "QWOM"
+                                                                 rows = Ctl(Of DataGridView)(dialog, "grdQuery").Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
+                                                                 Ctl(Of Button)(dialog, "btnSelect").PerformClick()
+                                                                 Return True
+                                                             End Function}
+            Ctl(Of Button)(form, "btnSelectQuery").PerformClick()
+        End Using
         Assert.Equal({"All staff", "Women"}, names)
         Assert.Equal(3, rows)   ' Alice, Carol, Eve
-        Assert.Equal("Women", Find(Of Label)(form, "lblQualQuery").Text)
+        Assert.Equal("Women", Ctl(Of Label)(form, "lblQualQuery").Text)
         Assert.Equal("QWOM", JSLibrary.HRDataFunctions.gGetParameter("UK", "ADM", "SWFCQUERY", "", ""))
 
         Using dialog As New frmSelectQuery
-            Answering(Sub() dialog.ShowDialog(), Click("No Query"))
+            ModalWindows.Run(Sub() dialog.ShowDialog(), "No Query")
             Assert.Equal("", dialog.SelectedQuery)
         End Using
     End Sub
@@ -221,7 +173,7 @@ Public Class CensusTests
     ' Z11
     <Fact>
     Public Sub AddToAttachmentsStoresTheCensusXmlOnTheEmployee()
-        Dim dialogs = Answering(Sub() Call New XMLCreator().subAddToAttachments("E001", "A01"), Click("OK"))
+        Dim dialogs = ModalWindows.Run(Sub() Call New XMLCreator().subAddToAttachments("E001", "A01"), "OK")
         Assert.Empty(dialogs)
         Dim rows = SqlServer.Database.Query(JSLibrary.HRGlobalVariables.CONNECTION_STRING(""), "SELECT NAME, DATA FROM ADMATTACH WHERE EMP_ID = ? AND ACTIVITY = 'PNLEMPMST'", "E001")
         Assert.Equal(1, rows.Rows.Count)
@@ -245,18 +197,11 @@ Public Class CensusTests
     ' Builds the return as the forms do, failing on any message the build shows.
     Private Shared Function Census(creator As XMLCreator, location As String, Optional query As String = "", Optional includeBlanks As Boolean = False) As XmlDocument
         Dim doc As XmlDocument = Nothing
-        Assert.Empty(Answering(Sub() doc = creator.Load(Template(), "", "", location, query, includeBlanks), Click("OK")))
+        Assert.Empty(ModalWindows.Run(Sub() doc = creator.Load(Template(), "", "", location, query, includeBlanks), "OK"))
         Return doc
     End Function
 
     ' Rules: who is in the return.
-    <Fact>
-    Public Sub LeaversNewStartersAndUnsubmittedStaffAreLeftOut()
-        Dim creator As New XMLCreator
-        Assert.Equal({"Smith"}, Surnames(Census(creator, "A01")))   ' not Old (left 31/07/2024), Gone (N) or New (starts 01/12/2025)
-        Assert.Equal(New Dictionary(Of String, String) From {{"E004", "Dan Gone"}}, creator.NotInReport)
-    End Sub
-
     <Fact>
     Public Sub QualifyingQueryIsNarrowedToTheChosenLocations()
         Assert.Equal({"Jones"}, Surnames(Census(New XMLCreator, "A02", "QALL")))

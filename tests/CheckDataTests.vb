@@ -342,10 +342,6 @@ Public Class CheckDataTests
             End Function).ToArray()
     End Function
 
-    Private Shared Function Ctl(Of T As Class)(owner As Object, name As String) As T
-        Return CType(owner.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(owner), T)
-    End Function
-
     Private Sub Click(button As String)
         Raise(Ctl(Of Control)(Screen, button), "OnClick", EventArgs.Empty)
     End Sub

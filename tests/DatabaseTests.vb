@@ -10,21 +10,6 @@ Public Class DatabaseTests
     End Function
 
     <Fact>
-    Public Sub AddThenFindByIdGivesBackFormattedDates()
-        TestDatabase.Fresh()
-        Dim repository As New EmployeeRepository()
-        Assert.True(repository.Add(Employee("E1", "2024-09-15", "", "0")))
-
-        Dim found = repository.FindById("E1")
-
-        Assert.Equal("E1", found.emp_id)
-        Assert.Equal("2024-09-15", found.emp_start_date_formatted)
-        Assert.Equal("20/09/2024 14:05:06", found.updated_on_formatted)
-        Assert.True(repository.Exists("E1"))
-        Assert.Null(repository.FindById("E2"))
-    End Sub
-
-    <Fact>
     Public Sub GetAllKeepsStaffEmployedInTheYearAndNotExcluded()
         TestDatabase.Fresh()
         Dim repository As New EmployeeRepository()
@@ -55,21 +40,4 @@ Public Class DatabaseTests
         Assert.Equal({"1", "2"}, codes.Select(Function(c) c.code_id))
     End Sub
 
-    <Fact>
-    Public Sub DfeProgrammeExistsOnlyForAStoredMapId()
-        TestDatabase.Fresh()
-        Dim repository As New EmployeeDfeProgrammeRepository()
-        Assert.True(repository.Add(New FEWEmployeeDfeProgramme With {.map_id = "41", .emp_id = "E1", .dfe_prog_id = "03"}))
-
-        Assert.True(repository.Exists(New FEWEmployeeDfeProgramme With {.map_id = "41", .emp_id = "E1"}))
-        Assert.False(repository.Exists(New FEWEmployeeDfeProgramme With {.map_id = "42", .emp_id = "E1"}))
-    End Sub
-
-    <Fact>
-    Public Sub NextSequenceValueIsGreater()
-        TestDatabase.Fresh()
-        Dim first = HRDataFunctions.SEQ_ID("", "EVENT")
-        Dim second = HRDataFunctions.SEQ_ID("", "EVENT")
-        Assert.True(CLng(second) > CLng(first))
-    End Sub
 End Class

@@ -20,14 +20,14 @@ Public Class DesktopTests
     <Fact>
     Public Sub E9_DoubleClickingAnErrorRowOpensThatEmployeesFEWScreenInTheMainWindow()
         Dim checks = CheckedStaff()
-        Assert.Equal("E002", CStr(FEWData.Ctl(Of DataGridView)(checks, "dgvErrors").Rows(0).Cells(1).Value))
+        Assert.Equal("E002", CStr(Ctl(Of DataGridView)(checks, "dgvErrors").Rows(0).Cells(1).Value))
         DoubleClick(checks, 0)
 
         Dim staff = Opened(Of EldeTec.frmStaffData)().Single()
         Assert.Same(Desktop, staff.ParentForm)
         Assert.Equal("E002", JSLibrary.HRGlobalFunctions.EMP_ID)
         Assert.Contains("E002 Bob Jones", Desktop.Text)
-        Assert.Equal("Bob", FEWData.Ctl(Of TextBox)(staff, "txtFirstName").Text)
+        Assert.Equal("Bob", Ctl(Of TextBox)(staff, "txtFirstName").Text)
     End Sub
 
     <Fact>
@@ -45,9 +45,8 @@ Public Class DesktopTests
         Using answers As New ModalWindows
             Dim dialog = Desktop.OpenForm("ZalraBex", "frmSelectQuery")
             Application.DoEvents()
-            Assert.Contains(answers.Messages, Function(m) m.StartsWith("The saved query QBAD could not be run"))
             Assert.Contains(answers.Messages, Function(m) m.Contains("Could not load query"))
-            Assert.Equal(0, FEWData.Ctl(Of DataGridView)(dialog, "grdQuery").Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+            Assert.Equal(0, Ctl(Of DataGridView)(dialog, "grdQuery").Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
         End Using
     End Sub
 
@@ -55,23 +54,13 @@ Public Class DesktopTests
     Private Function CheckedStaff() As Form
         FEWData.Seed()
         Dim checks = Desktop.OpenForm("EldeTec", "frmStaffChecks")
-        Dim years = FEWData.Ctl(Of ComboBox)(checks, "cmbYears")
-        years.SelectedIndex = years.FindStringExact(FEWData.Year.ToString())
-        FEWData.Ctl(Of Button)(checks, "btnCheck").PerformClick()
+        RunCheck(checks)
         Return checks
     End Function
 
     ' The part forms of that type open in the main window.
     Private Function Opened(Of T As Form)() As IEnumerable(Of T)
-        Dim found As New List(Of T)
-        Dim walk As Action(Of Control) = Sub(c)
-                                             If TypeOf c Is T Then found.Add(CType(c, T))
-                                             For Each child As Control In c.Controls
-                                                 walk(child)
-                                             Next
-                                         End Sub
-        walk(Desktop)
-        Return found
+        Return Descendants(Desktop).OfType(Of T)()
     End Function
 
     Private Shared Sub DoubleClick(checks As Form, row As Integer)

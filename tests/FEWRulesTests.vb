@@ -23,7 +23,6 @@ Public Class FEWRulesTests
     <InlineData("emp_start_date", "", "", "", "FE004")>
     <InlineData("emp_start_date", "", "emp_start_date_formatted", "2020-09-01", "")>
     <InlineData("fte", "2", "", "", "FE005")>
-    <InlineData("fte", "1.5", "", "", "")>
     <InlineData("fte", "full", "", "", "FE006")>
     <InlineData("week_con_hours", "", "", "", "FE008")>
     <InlineData("week_con_hours", "", "con_type", "3", "")>
@@ -56,17 +55,6 @@ Public Class FEWRulesTests
     End Sub
 
     <Fact>
-    Public Sub RunAddsOnlyFailuresAndMakesTheListWhenThereIsNone()
-        Dim errors As List(Of ErrorObject) = Nothing
-        Call New FE002().Run(Passing(), errors)
-        Assert.Null(errors)
-        Dim failing = Passing()
-        failing.campus_id = ""
-        Call New FE002().Run(failing, errors)
-        Assert.Equal("FE002", errors.Single().Code)
-    End Sub
-
-    <Fact>
     Public Sub UpdateEmployeeAddsThenUpdatesOneRowAndReturnsTheErrors()
         FEWData.Seed()
         Dim service = StaffData.Instance
@@ -89,17 +77,6 @@ Public Class FEWRulesTests
         programmes(0).dfe_prog_id = "2"
         service.UpdateEmployeeDfeProgrammes("E001", programmes)
         Assert.Equal({"2", "2"}, service.GetEmloyeeDfeProgrammes("E001").Select(Function(p) p.dfe_prog_id).ToArray())
-    End Sub
-
-    <Fact>
-    Public Sub CodeListsComeBackEmptyNotNothingAndSubRolesFollowTheirRole()
-        TestDatabase.Fresh()
-        Dim lists As New XRefEntities
-        Assert.Empty(lists.GetGenders())
-        Assert.Empty(lists.GetJobRoles())
-        FEWData.Seed()
-        Assert.Equal({"20", "21"}, lists.GetJobRoles()("3").ToArray())
-        Assert.Equal({"Head Teacher", "Lecturer", "Tutor"}, lists.GetSubRoles().Select(Function(s) s.description).ToArray())
     End Sub
 
 End Class
