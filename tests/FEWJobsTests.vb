@@ -208,6 +208,7 @@ Public Class FEWJobsTests
         years.SelectedIndex = years.FindStringExact(year)
         Ctl(Of TextBox)(f, "txtUkPrn").Text = "10001234"
         Ctl(Of TextBox)(f, "txtReportOutputLocation").Text = folder
+        Ctl(Of TextBox)(f, "txtProtectiveMarketing").Text = "   "
         Using answers As New ModalWindows("OK")
             Ctl(Of Button)(f, "btnExport").PerformClick()
             Assert.StartsWith("Staff data return file exported successfully", answers.Messages.Single())
@@ -223,6 +224,7 @@ Public Class FEWJobsTests
         Assert.Equal("3", ann.Element(ns + "JobRole").Element(ns + "Role").Value)
         Assert.Equal("20", ann.Element(ns + "JobRole").Element(ns + "SubRole").Value)
         Assert.Equal("2020-09-01", ann.Element(ns + "EmploymentStartDate").Value)
+        Assert.Empty(xml.Descendants(ns + "ProtectiveMarking"))
     End Sub
 
 End Class

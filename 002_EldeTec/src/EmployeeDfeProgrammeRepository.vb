@@ -89,13 +89,12 @@ Public Class EmployeeDfeProgrammeRepository
     Public Function Exists(dfeProgramme As FEWEmployeeDfeProgramme) As Boolean Implements IEmployeeDfeProgrammeRepository.Exists
         Dim params As New DynamicParameters()
 
-        Dim sql_exists = "SELECT TOP(1) map_id FROM pnlfewempdfemap WHERE variation_id = ? AND emp_id = ? AND map_id = ?"
+        Dim sql_exists = "SELECT COUNT(1) FROM pnlfewempdfemap WHERE variation_id = ? AND emp_id = ? AND map_id = ?"
         params.AddDynamicParams(New With {.VARIATION_ID = HRGlobalVariables.VARIATION_ID(), .EMP_ID = dfeProgramme.emp_id, .MAP_ID = dfeProgramme.map_id})
 
         Dim result As Boolean
         Try
-            ' When no row matches, the result is null, which reads as False. Any error also yields
-            ' False.
+            ' Any non-zero count converts to True. Any error yields False.
             result = _db.ExecuteScalar(Of Boolean)(sql_exists, params)
         Catch ex As Exception
             Return False

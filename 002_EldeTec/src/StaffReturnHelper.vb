@@ -7,12 +7,13 @@ Public Module StaffReturnHelper
     Public Function GetFileName(collection As String, yearOfCollection As String,
                                 ukPrn As String, serialNo As String) As String
 
+        Dim stamp As DateTime = DateTime.Now
         Dim formatFileName As String =
             collection & "-" &
             ukPrn & "-" &
             GetYearFileFormat(yearOfCollection) & "-" &
-            DateTime.Now.ToString("yyyyMMdd") & "-" &
-            DateTime.Now.ToString("HHmmss") & "-" &
+            stamp.ToString("yyyyMMdd") & "-" &
+            stamp.ToString("HHmmss") & "-" &
             serialNo &
             ".xml"
 

@@ -33,11 +33,11 @@ Public Class XMLCreator
             Dim fewMessage As Message = CreateMessage(_header)
             Dim xmlSerialiser As XmlSerializer = CreateXmlSerialiser(fewMessage, XMLns)
             Dim xmlSerialiserNamespaces As XmlSerializerNamespaces = CreateXmlSerialiserNamespaces(XMLns)
-            Dim xmlStreamWriter As StreamWriter = CreateStreamWriter(XMLFilename)
-
-            xmlSerialiser.Serialize(xmlStreamWriter, fewMessage, xmlSerialiserNamespaces)
-            xmlStreamWriter.Flush()
-            xmlStreamWriter.Close()
+            Using xmlStreamWriter As StreamWriter = CreateStreamWriter(XMLFilename)
+                xmlSerialiser.Serialize(xmlStreamWriter, fewMessage, xmlSerialiserNamespaces)
+                xmlStreamWriter.Flush()
+                xmlStreamWriter.Close()
+            End Using
         Catch ex As Exception
             ' Rethrows without wrapping, which keeps the original stack trace for the caller.
             Throw
@@ -234,9 +234,9 @@ Public Class XMLCreator
     End Function
 
     Private Function GetValueOrNothing(ByVal s As String) As Object
-        ' Nothing and "" both map to Nothing, so the serializer omits the element. Whitespace-only
-        ' input is trimmed to "" and returned as "", not Nothing.
-        If s Is Nothing OrElse s = "" Then Return Nothing
+        ' Nothing, "" and whitespace-only input all map to Nothing, so the serializer omits the
+        ' element.
+        If s Is Nothing OrElse Trim(s) = "" Then Return Nothing
         s = Trim(s)
 
         Return s
