@@ -212,6 +212,27 @@ Public Class CheckDataTests
         Assert.Equal(fires, Issues().Contains("Absence|E1|4935Q"))
     End Sub
 
+    ' A second contract from 2016 beside the 32.5 hours of the first: 4745Q on the hours together.
+    <Theory>
+    <InlineData(10.0, False)>
+    <InlineData(20.0, True)>
+    Public Sub Payments_and_roles_4745Q_hours_of_all_contracts_add_up(secondHours As Double, fires As Boolean)
+        Staff("E1", "Alice Able", "F", "TCH", "TCHR")
+        Exec("INSERT INTO PNLEMPHST (VARIATION_ID, EMP_ID, SEQ_ID, LOC_ID, START_DATE, CON_TYPE_ID, SOC_ID, JOB_GROUP_ID, STATUS_ID, SALARY, HOURS_PER_WEEK, WTE_FACTOR, LA_SCHOOL_LEVEL, ORIGIN_ID) VALUES (?, 'E1', 201, 'SCH1', '2016-09-01', 'PRM', 'TCH', 'TCHR', 'R', 12000, ?, 1, 'S', 'NEWTCH')", Variation, secondHours)
+        Assert.Equal(fires, Issues().Contains("Payment|E1|4745Q"))
+    End Sub
+
+    <Theory>
+    <InlineData(1, "", False)>
+    <InlineData(Nothing, "", True)>
+    <InlineData(Nothing, "C", False)>
+    Public Sub Payments_and_roles_4760_FTE_hours_are_needed_unless_the_WTE_operator_is_C(fte As Object, wteOperator As String, fires As Boolean)
+        Staff("E1", "Alice Able", "F", "TCH", "TCHR")
+        Exec("INSERT INTO PNLWTE (VARIATION_ID, CODE_ID, WTE_OPERATOR) VALUES (?, 'W1', ?)", Variation, wteOperator)
+        Exec("UPDATE PNLEMPHST SET WTE_FACTOR = ?, WTE_ID = 'W1' WHERE EMP_ID = 'E1'", fte)
+        Assert.Equal(fires, Issues().Contains("Payment|E1|4760"))
+    End Sub
+
     <Theory>
     <InlineData("7", False)>
     <InlineData("99", True)>

@@ -38,12 +38,14 @@ Partial Public Class SWFCErrorReport
                     End If
                     Dim FirstDay As Date
                     If Date.TryParse(nullCheck(Absence.SelectSingleNode("FirstDayOfAbsence")), FirstDay) Then
-                        ' SeqID is only rebuilt when the first day parses. Otherwise it keeps
-                        ' the predicate of the previous absence, or stays empty for the first
-                        ' one, and every GetID call below uses that. The date is written as
-                        ' yyyy-MM-dd, e.g. 2024-03-05, and IsNull turns a null start_date into
-                        ' an empty string so the comparison is never against null.
+                        ' SeqID is rebuilt for every absence, so every GetID call below uses
+                        ' this absence's predicate. The date is written as yyyy-MM-dd, e.g.
+                        ' 2024-03-05, and IsNull turns a null start_date into an empty string
+                        ' so the comparison is never against null. A first day that does not
+                        ' parse matches a record with no start date.
                         SeqID = CurAbsCode & " and IsNull(pnlempabs.start_date, '') = '" & CDate(nullCheck(Absence.SelectSingleNode("FirstDayOfAbsence"))).ToString("yyyy-MM-dd") & "'"
+                    Else
+                        SeqID = CurAbsCode & " and IsNull(pnlempabs.start_date, '') = ''"
                     End If
 
                     ' Absences with no last day are counted for the 4950Q check after the
@@ -76,14 +78,13 @@ Partial Public Class SWFCErrorReport
                         AbsenceErrorID += 1
                     End If
 
-                    Dim AcademicYr As String = Format(Today, "yyyy")
+                    Dim AcademicYr As String = Format(RefDate, "yyyy")
                     'hid-109657
                     'Start
                     Dim firstDate As Date
                     ' The date string is read in the current culture; with day-first order
-                    ' "01-09-2024" is 1 September 2024. The year comes from today's date, not
-                    ' from the reference date. TryParse runs first so CDate cannot throw on a
-                    ' bad value.
+                    ' "01-09-2024" is 1 September 2024. The year comes from the reference date.
+                    ' TryParse runs first so CDate cannot throw on a bad value.
                     If Date.TryParse(nullCheck(Absence.SelectSingleNode("FirstDayOfAbsence")), firstDate) AndAlso CDate(nullCheck(Absence.SelectSingleNode("FirstDayOfAbsence"))) >= CDate("01-09-" & AcademicYr) Then
                         'End
                         ' In the input file, the FirstDayOfAbsence should not be in the current academic year (after 31st August of the current year).
@@ -161,12 +162,10 @@ Partial Public Class SWFCErrorReport
                     End If
 
                     ' Only SIC and PRG absences take part in the overlap check after the loop.
-                    If nullCheck(Absence.SelectSingleNode("AbsenceCategory")) = "SIC" Or nullCheck(Absence.SelectSingleNode("AbsenceCategory")) = "PRG" Then
-                        ' The first day goes through CDate here without a parse check. A SIC
-                        ' or PRG absence with a missing or unreadable FirstDayOfAbsence
-                        ' therefore throws, and the Catch ends every remaining check for this
-                        ' staff member. Keys join the category and collIndex, e.g. "SIC0",
-                        ' "PRG1", so they never repeat.
+                    If (nullCheck(Absence.SelectSingleNode("AbsenceCategory")) = "SIC" Or nullCheck(Absence.SelectSingleNode("AbsenceCategory")) = "PRG") AndAlso Date.TryParse(nullCheck(Absence.SelectSingleNode("FirstDayOfAbsence")), FirstDay) Then
+                        ' A SIC or PRG absence with a missing or unreadable FirstDayOfAbsence
+                        ' is left out, since it cannot overlap. Keys join the category and
+                        ' collIndex, e.g. "SIC0", "PRG1", so they never repeat.
                         absdates.Add(nullCheck(Absence.SelectSingleNode("AbsenceCategory")) & collIndex, New AbsDates With {.AbsCode = nullCheck(Absence.SelectSingleNode("AbsenceCategory")),
                         .FirstDay = CDate(nullCheck(Absence.SelectSingleNode("FirstDayOfAbsence"))), .LastDay = nullCheck(Absence.SelectSingleNode("LastDayOfAbsence")), .Emp_ID = currentEmpID})
                         collIndex += 1

@@ -73,19 +73,19 @@ Partial Public Class SWFCErrorReport
                     PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, ""), .Forename = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), String), .Surname = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), String), .Rule = "4810", .SWFCitem = "PaymentType", .UpdateForm = UpdateForm})
                     PaymentErrorID += 1
                 End If
-                ' When parsing fails, TryParse leaves money at zero, and the two-decimal check
-                ' below still runs on that zero.
+                ' When parsing fails, TryParse leaves money at zero, which the two-decimal check
+                ' below passes, so the amount is reported once.
                 If Not Decimal.TryParse(CType(nullCheck(innerNode.SelectSingleNode("PaymentAmount")), String), money) Then
                     ' This filter picks payment rows with more than two decimal places.
                     PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "FLOOR(DEF_VALUE * 100)!= DEF_VALUE * 100"), .Forename = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), String), .Surname = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), String), .Rule = "4820", .SWFCitem = "PaymentAmount", .UpdateForm = UpdateForm})
                     PaymentErrorID += 1
                 End If
-                ' Decimal keeps the scale of the parsed text, so "12.50" has two digits after the
-                ' point and passes, while "12.5" or "12.500" is flagged. With no point, IndexOf
-                ' returns -1 and the whole text is measured.
+                ' Decimal keeps the scale of the parsed text, so "12", "12.5" and "12.50" pass,
+                ' while "12.500" is flagged. With no point, IndexOf returns -1 and nothing is
+                ' flagged.
                 Dim stringpence As String = money.ToString
                 Dim pplace As Integer = stringpence.IndexOf(".")
-                If stringpence.Substring(pplace + 1).Length <> 2 Then
+                If pplace >= 0 AndAlso stringpence.Substring(pplace + 1).Length > 2 Then
                     PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "FLOOR(DEF_VALUE * 100)!= DEF_VALUE * 100"), .Forename = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), String), .Surname = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), String), .Rule = "4820", .SWFCitem = "PaymentAmount", .UpdateForm = UpdateForm})
                     PaymentErrorID += 1
                 End If

@@ -106,7 +106,7 @@ Partial Public Class SWFCErrorReport
                 Dim WTEFactor As String = nullCheck(contractElement.SelectSingleNode("WTEFactor"))
                 ' Takes the first character of ContractStatus. Status "H" keeps the contract's
                 ' WTEFactor out of totalFTE.
-                Dim ContractStatus = nullCheck(contractElement.SelectSingleNode("ContractStatus"))(0)
+                Dim ContractStatus = Left(nullCheck(contractElement.SelectSingleNode("ContractStatus")), 1)
                 ' Contains here is a substring test, so an empty ContractType matches, and so does
                 ' a fragment such as "RM". The same applies to every space- or comma-separated
                 ' list tested with Contains in this method.
@@ -272,7 +272,7 @@ Partial Public Class SWFCErrorReport
                         If nullCheck(PostDetail.SelectSingleNode("Hours/HoursPerWeek")) <> "0" Then
                             hrsPerWeekZero += 1
                         End If
-                        totalHours = CDbl(nullCheck(PostDetail.SelectSingleNode("Hours/HoursPerWeek")))
+                        totalHours += CDbl(nullCheck(PostDetail.SelectSingleNode("Hours/HoursPerWeek")))
                     End If
                     step_no = "2"
 
@@ -280,7 +280,8 @@ Partial Public Class SWFCErrorReport
 
                     If Double.TryParse(nullCheck(PostDetail.SelectSingleNode("Hours/FTEHours")), parsedValue) Then
                         ' FTE and WeeksPerYear keep the last parseable value across posts and stay
-                        ' 0 when none parses. A 0 trips rules 4760, 4765Q and 4780 below.
+                        ' 0 when none parses. A 0 trips rules 4765Q and 4780 below, and 4760
+                        ' unless WTEOperator is "C".
                         FTE = nullCheck(PostDetail.SelectSingleNode("Hours/FTEHours"))
                     End If
 
@@ -433,7 +434,7 @@ Partial Public Class SWFCErrorReport
                 'Existing code is converted for performance 
                 Dim WTEOperator As String = nullCheck(contractElement.SelectNodes("WTEOperator")(0))
 
-                If (FTE < 1.0 Or
+                If (FTE < 1.0 And
                 (WTEOperator <> "C")) Then
                     PaymentsDetails.Add("HOUR" & HoursErrorID, New SWFCIssues With {.EmpID = currentEmpID, .SeqID = GetID("seq_id", "pnlemphst", currentEmpID, WCEstartDateSQL), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), .Rule = "4760", .SWFCitem = "FTEHours", .UpdateForm = ".frmMPNL010.A"})
                     HoursErrorID += 1
