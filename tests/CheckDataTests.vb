@@ -183,6 +183,44 @@ Public Class CheckDataTests
         Assert.Equal(fires, Issues().Contains("Staff|E1|4150"))
     End Sub
 
+    ' A status is held only when it is one of the listed values; an empty one is not held.
+    <Theory>
+    <InlineData(Nothing, "", "NA", "")>
+    <InlineData(Nothing, "1", "NA", "4235Q 4236Q 4237Q 4245")>
+    <InlineData(19, "", "NA", "")>
+    <InlineData(19, "1", "NA", "4235Q 4236Q 4237Q")>
+    <InlineData(40, "", "NQT1", "4260")>
+    <InlineData(40, "1", "NQT1", "")>
+    Public Sub Staff_details_4235Q_to_4260_QTS_EYTS_QTLS_and_HLTA_status_rules(age As Object, status As String, nqt As String, rules As String)
+        Staff("E1", "Alice Able", "F", "TCH", "TCHR")
+        Exec("UPDATE PNLEMPMST SET DATE_BIRTH = ? WHERE EMP_ID = 'E1'", If(age Is Nothing, Nothing, Today.AddYears(-CInt(age)).ToString("yyyy-MM-dd")))
+        Exec("UPDATE PNLEMPMSTX SET QTS_ID = ?, EYTS_ID = ?, QLTS_ID = ?, HLTA_ID = ?, NQTS_ID = ?, DATE_START_AGE = '1' WHERE EMP_ID = 'E1'", status, status, status, status, nqt)
+        Assert.Equal(rules, String.Join(" ", Issues().Select(Function(i) i.Split("|"c)(2)).Where(Function(r) {"4235Q", "4236Q", "4237Q", "4245", "4260"}.Contains(r))))
+    End Sub
+
+    <Fact>
+    Public Sub Staff_details_issues_are_saved_against_the_staff_table()
+        Staff("E1", "Alice Able", "F", "TCH", "TCHR")
+        Exec("UPDATE PNLEMPMST SET NI_NUMBER = NULL WHERE EMP_ID = 'E1'")
+        Issues()
+        Assert.Equal("PNLEMPMST", Query("SELECT ENTITY_NAME FROM PNLEMPSWCERR WHERE SWC_RULE = '4160Q'").Rows(0)(0))
+    End Sub
+
+    ' An unset QTS or PayRange, or an empty post, matches no listed code.
+    <Theory>
+    <InlineData("TCH", "1", "LP", "")>
+    <InlineData("TCH", Nothing, "LP", "4470Q")>
+    <InlineData("TAS", "0", Nothing, "")>
+    <InlineData(Nothing, "1", "LD", "")>
+    <InlineData("HDT", "1", "LD", "")>
+    <InlineData("HDT", "1", Nothing, "4490")>
+    Public Sub Contracts_4470Q_4480Q_4490_pay_range_must_fit_the_status_and_post(post As String, qts As String, payRange As String, rules As String)
+        Staff("E1", "Alice Able", "F", post, "TCHR")
+        Exec("UPDATE PNLEMPMSTX SET QTS_ID = ? WHERE EMP_ID = 'E1'", qts)
+        Exec("UPDATE PNLEMPHST SET SWC_PAY_RANGE = ? WHERE EMP_ID = 'E1'", payRange)
+        Assert.Equal(rules, String.Join(" ", Issues().Select(Function(i) i.Split("|"c)(2)).Where(Function(r) {"4470Q", "4480Q", "4490"}.Contains(r))))
+    End Sub
+
     <Theory>
     <InlineData("PRM", False)>
     <InlineData("XYZ", True)>

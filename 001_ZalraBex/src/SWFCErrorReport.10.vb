@@ -26,20 +26,20 @@ Partial Public Class SWFCErrorReport
                     cont = "IsNull(pnlemphst.salary, '') = '" & Replace(CStr(nullCheck(pay.SelectSingleNode("BasePay"))), "'", "''") & "'"
                 End If
                 Dim qualified As Boolean = False
-                ' Any one of QTS, EYTS or QTLS makes the person qualified. This is a substring
-                ' test, so values such as "1" or "True" match. A missing key throws and ends in
+                ' Any one of QTS, EYTS or QTLS makes the person qualified. Each value must equal
+                ' one of the listed items, such as "1" or "True". A missing key throws and ends in
                 ' the Catch.
-                If "True true TRUE 1.".Contains(Status("QTS")) Then
+                If "True true TRUE 1".Split(" "c).Contains(Status("QTS")) Then
                     qualified = True
-                ElseIf "True true TRUE 1.".Contains(Status("EYTS")) Then
+                ElseIf "True true TRUE 1".Split(" "c).Contains(Status("EYTS")) Then
                     qualified = True
-                ElseIf "True true TRUE 1.".Contains(Status("QTLS")) Then
+                ElseIf "True true TRUE 1".Split(" "c).Contains(Status("QTLS")) Then
                     qualified = True
                 Else
                     qualified = False
                 End If
                 'QTS false and pay possession  
-                If "LD TE TU LP".Contains(nullCheck(pay.SelectSingleNode("PayRange"))) And qualified = False Then
+                If "LD TE TU LP".Split(" "c).Contains(nullCheck(pay.SelectSingleNode("PayRange"))) And qualified = False Then
                     ' ContractErrorID goes up after each add, so the next issue gets its own key.
                     ContractDetails.Add("CON" & ContractErrorID, New SWFCIssues With {.EmpID = currentempid,
                                                                                       .SeqID = GetID("seq_id", "pnlemphst", currentempid, cont),
@@ -64,7 +64,7 @@ Partial Public Class SWFCErrorReport
 
                 ' Rule 4480Q: a post in the first list must not have a pay range from the second
                 ' list.
-                If "SUP LNT OSP TAS SBP".Contains(post) And "LD TE TU LP UT".Contains(nullCheck(pay.SelectSingleNode("PayRange"))) Then
+                If "SUP LNT OSP TAS SBP".Split(" "c).Contains(post) And "LD TE TU LP UT".Split(" "c).Contains(nullCheck(pay.SelectSingleNode("PayRange"))) Then
                     ContractDetails.Add("CON" & ContractErrorID, New SWFCIssues With {.EmpID = currentempid,
                                                                                       .SeqID = GetID("seq_id", "pnlemphst", currentempid, cont),
                                                                                       .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
@@ -76,7 +76,7 @@ Partial Public Class SWFCErrorReport
                 End If
 
                 ' Allow Learner driver and work on trial to have one grade only.
-                If "LD OT".Contains(nullCheck(pay.SelectSingleNode("PayRange"))) Then
+                If "LD OT".Split(" "c).Contains(nullCheck(pay.SelectSingleNode("PayRange"))) Then
                     previousgradeExists = True
                 End If
             Next

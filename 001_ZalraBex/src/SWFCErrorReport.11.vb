@@ -82,14 +82,14 @@ Partial Public Class SWFCErrorReport
                 End If
             End If
 
-            ' A length above 8 guarantees that Substring(8, 1) exists. A non-empty value of 1 to 8
-            ' characters therefore gets neither 4150 nor 4155. Example "AB123456C": "AB" is
+            ' A non-empty value of 1 to 8 characters gets 4150 without the other tests, which need
+            ' Substring(8, 1) to exist; 4155 needs the same length. Example "AB123456C": "AB" is
             ' alphanumeric, "123456" is numeric, "C" is in A to D, and neither A nor B is barred,
-            ' so no 4150. Only the suffix is upper-cased; the prefix is tested as given.
-            If nullCheck(staffElement.SelectSingleNode("NINumber")) <> "" And nullCheck(staffElement.SelectSingleNode("NINumber")).Length > 8 Then
-                If Not Regex.IsMatch(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(0, 2), "^[a-zA-Z0-9]+$") Or
+            ' so no 4150. The suffix and the prefix letters are upper-cased for the tests.
+            If nullCheck(staffElement.SelectSingleNode("NINumber")) <> "" Then
+                If nullCheck(staffElement.SelectSingleNode("NINumber")).Length < 9 OrElse Not Regex.IsMatch(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(0, 2), "^[a-zA-Z0-9]+$") Or
                    Not IsNumeric(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(2, 6)) Or Not "A B C D".Contains(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(8, 1).ToUpper) Or
-                        "D F I Q U V".Contains(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(0, 1)) Or "D F I Q U V".Contains(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(1, 1)) Then
+                        "D F I Q U V".Contains(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(0, 1).ToUpper) Or "D F I Q U V".Contains(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(1, 1).ToUpper) Then
                     StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                 .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
                 .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -100,7 +100,7 @@ Partial Public Class SWFCErrorReport
                 End If
 
                 ' Runs independently of 4150, so one value can raise both 4150 and 4155.
-                If "GB BG NK KN TN NT ZZ".Contains(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(0, 2)) Then
+                If nullCheck(staffElement.SelectSingleNode("NINumber")).Length > 8 AndAlso "GB BG NK KN TN NT ZZ".Contains(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(0, 2)) Then
                     StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                 .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
                 .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -111,8 +111,8 @@ Partial Public Class SWFCErrorReport
                 End If
             End If
 
-            ' An empty NI number gets only 4160Q, because the format rules above need more than 8
-            ' characters.
+            ' An empty NI number gets only 4160Q, because the format rules above need a non-empty
+            ' value.
             If nullCheck(staffElement.SelectSingleNode("NINumber")) = "" Then
                 StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                 .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
@@ -147,12 +147,11 @@ Partial Public Class SWFCErrorReport
             End If
 
             ' Both operands repeat the same parse; the block only needs PersonBirthDate to be a
-            ' valid date so that DateDiff can convert the string.
+            ' valid date so that CDate can convert the string.
             If Date.TryParse(nullCheck(staffElement.SelectSingleNode("PersonBirthDate")), New Date) And Date.TryParse(nullCheck(staffElement.SelectSingleNode("PersonBirthDate")), New Date) Then
-                ' DateDiff with DateInterval.Year counts calendar-year boundaries, not birthdays.
-                ' Someone born on 31 December and checked on 1 January thirteen years later counts
-                ' as 13, although they are 12. Counted ages from 13 to 100 inclusive pass.
-                If DateDiff(DateInterval.Year, nullCheck(staffElement.SelectSingleNode("PersonBirthDate")), Today) < 13 Or DateDiff(DateInterval.Year, nullCheck(staffElement.SelectSingleNode("PersonBirthDate")), Today) > 100 Then
+                ' The birth date is compared with today less the years, so the age counts whole
+                ' years to the last birthday. Ages from 13 to 100 inclusive pass.
+                If CDate(nullCheck(staffElement.SelectSingleNode("PersonBirthDate"))) > Today.AddYears(-13) Or CDate(nullCheck(staffElement.SelectSingleNode("PersonBirthDate"))) <= Today.AddYears(-101) Then
                     StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                     .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
                     .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -183,9 +182,10 @@ Partial Public Class SWFCErrorReport
                 StaffErrorID += 1
             End If
 
-            ' Contains is a substring test on the list, so any text occurring inside it passes,
-            ' not only the six whole values. EYTS, QTLS and HLTAStatus below use the same test.
-            If Not "true TRUE false FALSE 1 0".Contains(nullCheck(staffElement.SelectSingleNode("QTS"))) Then
+            ' The value must equal one of the six listed values or be empty (the leading space
+            ' gives an empty item): a blank status is written for a null one, and 4228 reports it
+            ' missing for a teacher. EYTS, QTLS and HLTAStatus below use the same test.
+            If Not " true TRUE false FALSE 1 0".Split(" "c).Contains(nullCheck(staffElement.SelectSingleNode("QTS"))) Then
                 StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
 .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
 .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -195,7 +195,7 @@ Partial Public Class SWFCErrorReport
                 StaffErrorID += 1
             End If
 
-            If Not "true TRUE false FALSE 1 0".Contains(nullCheck(staffElement.SelectSingleNode("EYTS"))) Then
+            If Not " true TRUE false FALSE 1 0".Split(" "c).Contains(nullCheck(staffElement.SelectSingleNode("EYTS"))) Then
                 StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
 .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
 .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -205,7 +205,7 @@ Partial Public Class SWFCErrorReport
                 StaffErrorID += 1
             End If
 
-            If Not "true TRUE false FALSE 1 0".Contains(nullCheck(staffElement.SelectSingleNode("QTLS"))) Then
+            If Not " true TRUE false FALSE 1 0".Split(" "c).Contains(nullCheck(staffElement.SelectSingleNode("QTLS"))) Then
                 StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
 .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
 .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -215,10 +215,10 @@ Partial Public Class SWFCErrorReport
                 StaffErrorID += 1
             End If
 
-            ' With a valid birth date, holding QTS, EYTS or QTLS at a counted age under 21 raises
+            ' With a valid birth date, holding QTS, EYTS or QTLS at an age under 21 raises
             ' 4235Q, 4236Q or 4237Q. Each status is checked on its own.
             If Date.TryParse(nullCheck(staffElement.SelectSingleNode("PersonBirthDate")), New Date) Then
-                If "true TRUE 1".Contains(nullCheck(staffElement.SelectSingleNode("QTS"))) And DateDiff(DateInterval.Year, nullCheck(staffElement.SelectSingleNode("PersonBirthDate")), Today) < 21 Then
+                If "true TRUE 1".Split(" "c).Contains(nullCheck(staffElement.SelectSingleNode("QTS"))) And CDate(nullCheck(staffElement.SelectSingleNode("PersonBirthDate"))) > Today.AddYears(-21) Then
                     StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                     .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
                     .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -228,7 +228,7 @@ Partial Public Class SWFCErrorReport
                     StaffErrorID += 1
                 End If
 
-                If "true TRUE 1".Contains(nullCheck(staffElement.SelectSingleNode("EYTS"))) And DateDiff(DateInterval.Year, nullCheck(staffElement.SelectSingleNode("PersonBirthDate")), Today) < 21 Then
+                If "true TRUE 1".Split(" "c).Contains(nullCheck(staffElement.SelectSingleNode("EYTS"))) And CDate(nullCheck(staffElement.SelectSingleNode("PersonBirthDate"))) > Today.AddYears(-21) Then
                     StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                     .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
                     .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -238,7 +238,7 @@ Partial Public Class SWFCErrorReport
                     StaffErrorID += 1
                 End If
 
-                If "true TRUE 1".Contains(nullCheck(staffElement.SelectSingleNode("QTLS"))) And DateDiff(DateInterval.Year, nullCheck(staffElement.SelectSingleNode("PersonBirthDate")), Today) < 21 Then
+                If "true TRUE 1".Split(" "c).Contains(nullCheck(staffElement.SelectSingleNode("QTLS"))) And CDate(nullCheck(staffElement.SelectSingleNode("PersonBirthDate"))) > Today.AddYears(-21) Then
                     StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                     .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
                     .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -250,7 +250,7 @@ Partial Public Class SWFCErrorReport
             Else
                 ' Without a parseable birth date the age cannot be worked out, so any held status
                 ' raises the same rule as an under-21 holder.
-                If "true TRUE 1".Contains(nullCheck(staffElement.SelectSingleNode("QTS"))) Then
+                If "true TRUE 1".Split(" "c).Contains(nullCheck(staffElement.SelectSingleNode("QTS"))) Then
                     StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                             .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
                             .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -260,7 +260,7 @@ Partial Public Class SWFCErrorReport
                     StaffErrorID += 1
                 End If
 
-                If "true TRUE 1".Contains(nullCheck(staffElement.SelectSingleNode("EYTS"))) Then
+                If "true TRUE 1".Split(" "c).Contains(nullCheck(staffElement.SelectSingleNode("EYTS"))) Then
                     StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                             .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
                             .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -270,7 +270,7 @@ Partial Public Class SWFCErrorReport
                     StaffErrorID += 1
                 End If
 
-                If "true TRUE 1".Contains(nullCheck(staffElement.SelectSingleNode("QTLS"))) Then
+                If "true TRUE 1".Split(" "c).Contains(nullCheck(staffElement.SelectSingleNode("QTLS"))) Then
                     StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                             .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
                             .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -281,7 +281,7 @@ Partial Public Class SWFCErrorReport
                 End If
             End If
 
-            If Not "true TRUE false FALSE 1 0".Contains(nullCheck(staffElement.SelectSingleNode("HLTAStatus"))) Then
+            If Not " true TRUE false FALSE 1 0".Split(" "c).Contains(nullCheck(staffElement.SelectSingleNode("HLTAStatus"))) Then
                 StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                     .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
                     .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -293,7 +293,7 @@ Partial Public Class SWFCErrorReport
 
             If Date.TryParse(nullCheck(staffElement.SelectSingleNode("PersonBirthDate")), New Date) Then
                 ' The HLTA age limit is 18 rather than the 21 used for teaching statuses.
-                If "true TRUE 1".Contains(nullCheck(staffElement.SelectSingleNode("HLTAStatus"))) And DateDiff(DateInterval.Year, nullCheck(staffElement.SelectSingleNode("PersonBirthDate")), Today) < 18 Then
+                If "true TRUE 1".Split(" "c).Contains(nullCheck(staffElement.SelectSingleNode("HLTAStatus"))) And CDate(nullCheck(staffElement.SelectSingleNode("PersonBirthDate"))) > Today.AddYears(-18) Then
                     StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                     .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
                     .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -304,7 +304,7 @@ Partial Public Class SWFCErrorReport
                 End If
             Else
                 ' With no parseable birth date, a held HLTA status raises 4245 whatever the age.
-                If "true TRUE 1".Contains(nullCheck(staffElement.SelectSingleNode("HLTAStatus"))) Then
+                If "true TRUE 1".Split(" "c).Contains(nullCheck(staffElement.SelectSingleNode("HLTAStatus"))) Then
                     StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                     .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
                     .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
@@ -317,7 +317,7 @@ Partial Public Class SWFCErrorReport
 
             ' Equals is case-sensitive, so only the exact values "NQT1" and "NQT2" require QTS.
             If nullCheck(staffElement.SelectSingleNode("NewlyQualifiedTeacher")).Equals("NQT1") Or nullCheck(staffElement.SelectSingleNode("NewlyQualifiedTeacher")).Equals("NQT2") Then
-                If Not "true TRUE 1".Contains(nullCheck(staffElement.SelectSingleNode("QTS"))) Then
+                If Not "true TRUE 1".Split(" "c).Contains(nullCheck(staffElement.SelectSingleNode("QTS"))) Then
                     StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                 .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
                 .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),

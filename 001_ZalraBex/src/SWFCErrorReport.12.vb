@@ -247,11 +247,11 @@ Partial Public Class SWFCErrorReport
         Dim cmd = New OleDbCommand(sqlAqm, objCon)
 
         cmd.Connection.Open()
-
-        cmd.ExecuteNonQuery()
-
-
-        cmd.Connection.Close()
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            cmd.Connection.Close()
+        End Try
 
     End Sub
 
@@ -276,7 +276,7 @@ Partial Public Class SWFCErrorReport
         Select Case ent
             Case "CON"
                 Return "PNLEMPHST"
-            Case "STAF", "PAY", "ROL"
+            Case "STA", "PAY", "ROL"
                 Return "PNLEMPMST"
             Case "ABS"
                 Return "PNLEMPABS"
