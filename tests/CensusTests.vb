@@ -213,4 +213,25 @@ Public Class CensusTests
         Assert.Empty(Census(New XMLCreator, "A01").SelectNodes("//QTSRoute").Cast(Of XmlNode))
         Assert.Single(Census(New XMLCreator, "A01", "", True).SelectNodes("//QTSRoute").Cast(Of XmlNode))
     End Sub
+
+    ' Rules: what a member carries. An absence from the first day of the census year is kept,
+    ' and a blank ethnicity takes the not-obtained code.
+    <Fact>
+    Public Sub FirstDayAbsenceIsKeptAndBlankEthnicityIsNotObtained()
+        TestDatabase.Exec("INSERT INTO PNLEMPABS (VARIATION_ID, EMP_ID, SEQ_ID, ABSENT_ID, POST_SEQ_ID, START_DATE, END_DATE, DURATION) VALUES ('1', 'E001', 2, 'SICK', 1, '2024-09-01', '2024-09-02', 200)")
+        TestDatabase.Exec("UPDATE PNLEMPMST SET ETH_ORIG_ID = ' ' WHERE EMP_ID = 'E001'")
+        Dim doc = Census(New XMLCreator, "A01")
+        Assert.Contains("2024-09-01", doc.SelectNodes("//FirstDayOfAbsence").Cast(Of XmlNode).Select(Function(n) n.InnerText))
+        Assert.Equal({"NOBT"}, doc.SelectNodes("//Ethnicity").Cast(Of XmlNode).Select(Function(n) n.InnerText))
+    End Sub
+
+    ' Rules: the agency file. A data row ending in a comma is read as its fields.
+    <Fact>
+    Public Sub AgencyRowWithATrailingCommaIsRead()
+        Dim agency = IO.Path.Combine(folder, "agency.csv")
+        File.WriteAllText(agency, "Loc,Category,Count" & vbLf & "A01,TA,2," & vbLf)
+        Dim doc As XmlDocument = Nothing
+        Assert.Empty(ModalWindows.Run(Sub() doc = New XMLCreator().Load(Template(), "", agency, "A01"), "OK"))
+        Assert.Equal({"TA", "2"}, doc.SelectNodes("//AgencyTPsupportCount/*").Cast(Of XmlNode).Select(Function(n) n.InnerText))
+    End Sub
 End Class

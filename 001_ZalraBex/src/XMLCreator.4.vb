@@ -63,9 +63,9 @@ Partial Public Class XMLCreator
                             ' row. The outer catch ends processing for this employee.
                             Try
                                 ' This check runs in code on top of the query window. It keeps
-                                ' starts after 1 September of the previous year and up to 31
-                                ' August of RefDate's year.
-                                If (CDate(lcActStartDate) > "01/09/" & (RefDate.Year - 1).ToString) And (CDate(lcActStartDate) <= "31/08/" & (RefDate.Year).ToString) Then
+                                ' starts from 1 September of the previous year up to 31 August
+                                ' of RefDate's year.
+                                If (CDate(lcActStartDate) >= New Date(RefDate.Year - 1, 9, 1)) And (CDate(lcActStartDate) <= New Date(RefDate.Year, 8, 31)) Then
                                     If lcActStartDate <> "" Then
                                         CopyAB.GetElementsByTagName("FirstDayOfAbsence")(0).InnerXml = CDate(fncTrim(lcActStartDate)).ToString("yyyy-MM-dd")
                                     Else
@@ -103,7 +103,7 @@ Partial Public Class XMLCreator
                                     ' The category comes from SWCABS_ID on the joined
                                     ' PNLABSENT row. It is written only when the absence
                                     ' carries an absent_id.
-                                    If Not dr.Item(ds_abs.Columns.IndexOf("absent_id")) = "" Then
+                                    If Not ABSENT_ID = "" Then
                                         CopyAB.GetElementsByTagName("AbsenceCategory")(0).InnerXml = fncTrim(ABSENCE_CAT.ToString)
                                     Else
                                         CopyAB.GetElementsByTagName("AbsenceCategory")(0).InnerXml = ""
@@ -160,7 +160,7 @@ Partial Public Class XMLCreator
                             ' row. The outer catch ends processing for this employee.
                             Try
 
-                                If CDate(rsAbs.Fields("ACTUAL_START_DATE").Value) > "01/09/" & (RefDate.Year - 1).ToString And CDate(rsAbs.Fields("ACTUAL_START_DATE").Value) <= "31/08/" & (RefDate.Year).ToString Then
+                                If CDate(rsAbs.Fields("ACTUAL_START_DATE").Value) >= New Date(RefDate.Year - 1, 9, 1) And CDate(rsAbs.Fields("ACTUAL_START_DATE").Value) <= New Date(RefDate.Year, 8, 31) Then
                                     'GET ABSENCES FROM THE ABSENCE table
                                     'And INSERT EACH ABSENCE
                                     If Not IsDBNull(rsAbs.Fields("ACTUAL_START_DATE").Value) Then

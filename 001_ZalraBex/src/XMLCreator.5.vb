@@ -62,12 +62,12 @@ Partial Public Class XMLCreator
                 strSplit = Split(rsPNLEMPMST.Fields("forename").Value, " ")
                 If strSplit.GetLength(0) > 1 Then
                     Holder = CopyHR.GetElementsByTagName("PersonGivenName").Item(0)
-                    CopyHR.GetElementsByTagName("GivenName").Item(0).InnerXml = strSplit(0)
+                    CopyHR.GetElementsByTagName("GivenName").Item(0).InnerText = strSplit(0)
                     CopyHR.GetElementsByTagName("GivenName").Item(0).RemoveAll()
                     For Each strPart As String In strSplit
                         ' Holder is reused for every word, but each pass appends a clone, so later
                         ' words do not overwrite earlier elements.
-                        Holder.InnerXml = strPart
+                        Holder.InnerText = strPart
                         CopyHR.GetElementsByTagName("GivenName").Item(0).AppendChild(Holder.Clone)
                     Next
                 Else
@@ -107,7 +107,7 @@ Partial Public Class XMLCreator
             ' The birth date is written as yyyy-MM-dd, so 3 March 1980 becomes "1980-03-03".
             If IsDBNull(rsPNLEMPMST.Fields("date_birth").Value) = False Then CopyHR.GetElementsByTagName("PersonBirthDate").Item(0).InnerXml = CDate(fncTrim(rsPNLEMPMST.Fields("date_birth").Value)).ToString("yyyy-MM-dd")
             If IsDBNull(rsPNLEMPMST.Fields("eth_orig_id").Value) = False Then
-                If IsDBNull(rsPNLEMPMST.Fields("eth_orig_id").Value.trim) = False Then
+                If rsPNLEMPMST.Fields("eth_orig_id").Value.trim <> "" Then
                     CopyHR.GetElementsByTagName("Ethnicity").Item(0).InnerXml = fncTrim(RemoveIllegalXMLCharacters(rsPNLEMPMST.Fields("eth_orig_id").Value))
                 Else
                     If IncludeBlank = True Then
@@ -180,7 +180,7 @@ Partial Public Class XMLCreator
                 Else
                     CopyHR.GetElementsByTagName("SLT").Item(0).InnerText = "false"
                 End If
-                If Not IsDBNull(hrRS.Fields("DATE_START_AGE")) Then CopyHR.GetElementsByTagName("DateStartAge").Item(0).InnerXml = fncTrim(hrRS.Fields("DATE_START_AGE"))
+                If Not IsDBNull(hrRS.Fields("DATE_START_AGE").Value) Then CopyHR.GetElementsByTagName("DateStartAge").Item(0).InnerXml = fncTrim(hrRS.Fields("DATE_START_AGE"))
 
             End If
 
@@ -331,8 +331,8 @@ Partial Public Class XMLCreator
     End Function
 
     ''' <summary>
-    ''' Keeps only characters that XML 1.0 allows and escapes "&amp;" as "&amp;amp;", because the
-    ''' result is assigned to InnerXml. A Char is 16 bits, so surrogate halves fail every range and
+    ''' Keeps only characters that XML 1.0 allows and escapes "&amp;", "&lt;" and "&gt;" as XML text,
+    ''' because the result is assigned to InnerXml. A Char is 16 bits, so surrogate halves fail every range and
     ''' characters beyond U+FFFF are dropped.
     ''' </summary>
     Function RemoveIllegalXMLCharacters(ByVal Content As String) As String
@@ -344,8 +344,8 @@ Partial Public Class XMLCreator
                 NewString.Append(ch)
             End If
         Next
-        ' Escaping runs after filtering, so the added "&amp;" text is never filtered.
-        NewString = NewString.Replace("&", "&amp;")
+        ' Escaping runs after filtering, so the added entity text is never filtered.
+        NewString = NewString.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")
 
         Return NewString.ToString()
     End Function

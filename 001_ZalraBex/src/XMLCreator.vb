@@ -287,15 +287,15 @@ Partial Public Class XMLCreator
                     End If
 
                     'Leavers must have left after the 1st September of the previous year.
-                    If Not IsDBNull(rsEMPS.Fields("date_left").Value) Then
-                        ' date_left must be null or a parseable date. An empty string makes Parse
-                        ' throw, which ends Load.
+                    If fncTrim(rsEMPS.Fields("date_left").Value) <> "" Then
+                        ' A null or empty date_left means no leave date, as in the leavers query;
+                        ' anything else must be a parseable date.
                         Dim DateLeft As DateTime = DateTime.Parse(CStr(rsEMPS.Fields("date_left").Value))
                         Dim CensusStart As String = "01/09/"
-                        ' Parse uses the current culture, so "01/09/" reads as 1 September only
-                        ' where the day comes first. The test is strictly after, so a reference
-                        ' date in year N excludes anyone who left on or before 01/09/(N-1).
-                        If DateLeft > DateTime.Parse(CensusStart & (RefDate.Year - 1).ToString) Then
+                        ' Read day first whatever the culture, so "01/09/" is 1 September. The
+                        ' test is strictly after, so a reference date in year N excludes anyone
+                        ' who left on or before 01/09/(N-1).
+                        If DateLeft > DateTime.ParseExact(CensusStart & (RefDate.Year - 1).ToString, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) Then
                             validEMP = True
                         Else
                             validEMP = False
@@ -347,6 +347,9 @@ Partial Public Class XMLCreator
             ' occasionals work done above is discarded.
             Load = Nothing
         End If
+        For Each rs As ADODB.Recordset In {rsAbsHist, rsQual, rsPNLETHNIC, rsCurrHist, rsEMPSX, rsHist, rsLocs, rsQuery, RSLeavers}
+            gsubCloseRecordSet(rs)
+        Next
 
     End Function
 
@@ -421,9 +424,10 @@ Partial Public Class XMLCreator
         Dim sr As StreamReader
 
         Try
-            ' An unreadable file returns quietly and the return gets no agency data.
+            ' An unreadable file is reported and the return gets no agency data.
             sr = New StreamReader(AgencyFilePath)
         Catch ex As Exception
+            JSMessage.CallHandler.JSMsg(ErrorCode.ErrorCodes.SIR_ErrorReadingFile, "There was an issue retrieving the Agency data.  Please check the file and try again", "Error in Agency data", "Error in Agency data", Nothing, Nothing)
             Exit Sub
         End Try
 
@@ -450,11 +454,12 @@ Partial Public Class XMLCreator
                 Exit While
             End If
             Dim newRow As DataRow = dt.NewRow()
-            ' This is a plain comma split with no quoting. A row with more fields than headers
-            ' throws here, outside the Try. Missing trailing fields are left DBNull.
-            newRow.ItemArray = sColumns.Split(","c)
+            ' This is a plain comma split with no quoting. Fields beyond the header count, such as
+            ' after a trailing comma, are dropped. Missing trailing fields are left DBNull.
+            newRow.ItemArray = sColumns.Split(","c).Take(dt.Columns.Count).ToArray()
             dt.Rows.Add(newRow)
         End While
+        sr.Close()
 
         Try
             'loop through the datatable created above.
