@@ -79,6 +79,22 @@ Public Class CheckDataTests
         Assert.Contains(ethnicity.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(0).Value) = "WBRI" AndAlso CStr(r.Cells(1).Value) = "2")
     End Sub
 
+    ' The stand-in's numeric DAILY_RATE column cannot hold the Y the checks read, so E1's contract
+    ' is marked as paid a daily rate in the built report.
+    <Fact>
+    Public Sub Z6_summary_counts_other_staff_and_contracts_with_neither_base_pay_nor_daily_rate()
+        Staff("E1", "Alice Able", "F", "TCH", "TCHR")
+        Staff("E2", "Bob Bond", "U", "TAS", "TASS")
+        Exec("UPDATE PNLEMPHST SET SALARY = NULL")
+        Open()
+        Dim check As New SWFCErrorReport
+        check.GetReportData("SCH1")
+        check.Report.SelectSingleNode("//SchoolWorkforceMember[empid='E1']//DailyRate").InnerText = "Y"
+        check.InterrogateReport()
+        Assert.True(Boxes.Messages.Count = 0, String.Join(vbLf, Boxes.Messages))
+        Assert.Equal({1, 2, 1}, {check.SummaryData.TotalOtherStaff, check.SummaryData.NoConsNoBasePay, check.SummaryData.NoConsNoBaseDayDaily})
+    End Sub
+
     <Fact>
     Public Sub Z7_Print_Summary_after_checks_writes_the_report()
         Dim folder = Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "swfc-reports-" & Guid.NewGuid().ToString("N"))).FullName
@@ -228,6 +244,41 @@ Public Class CheckDataTests
         Staff("E1", "Alice Able", "F", "TCH", "TCHR")
         Exec("INSERT INTO PNLEMPQUA (VARIATION_ID, EMP_ID, SEQ_ID, ANALYSIS_ID, CLASS_ID, SUBJ1_ID, SUBJ2_ID) VALUES (?, 'E1', 1, 'BA', '1', ?, 'F300')", Variation, subject)
         Assert.Equal(fires, Issues().Contains("Qualification|E1|6220"))
+    End Sub
+
+    <Theory>
+    <InlineData("C100", "C100", True)>
+    <InlineData("C100", Nothing, False)>
+    <InlineData(Nothing, Nothing, False)>
+    Public Sub Qualifications_6245_subjects_must_not_repeat(first As String, second As String, fires As Boolean)
+        Staff("E1", "Alice Able", "F", "TCH", "TCHR")
+        Exec("INSERT INTO PNLEMPQUA (VARIATION_ID, EMP_ID, SEQ_ID, ANALYSIS_ID, CLASS_ID, SUBJ1_ID, SUBJ2_ID) VALUES (?, 'E1', 1, 'BA', '1', ?, ?)", Variation, first, second)
+        Assert.Equal(fires, Issues().Contains("Qualification|E1|6245"))
+    End Sub
+
+    <Theory>
+    <InlineData(0, False)>
+    <InlineData(1, True)>
+    Public Sub Generic_30_the_collection_year_must_be_this_year(yearsBack As Integer, fires As Boolean)
+        Staff("E1", "Alice Able", "F", "TCH", "TCHR")
+        Exec("UPDATE ADMCNTRL SET PARAM_VALUE = ? WHERE PARAM_ID = 'SWCYEAR'", CStr(Year - yearsBack))
+        Assert.Equal(fires, Issues().Contains("General|NA|30"))
+    End Sub
+
+    ' Vacancies (read from the Submit screen's file) and educational psychologists are parts of a
+    ' return that the check's own build leaves empty: put into the built report, they are checked.
+    <Theory>
+    <InlineData("Message/School/Vacancies", "<Vacancy><VacancyPost>TCH</VacancyPost><Subject /><Tenure /><VacancyTemporarilyFilled /><VacancyAdvertised /></Vacancy>", "7005")>
+    <InlineData("Message", "<EducationalPsychologists><EdPsychsFTE>3</EdPsychsFTE><EdPsychsPT>2</EdPsychsPT></EducationalPsychologists>", "8000")>
+    Public Sub Vacancies_7005_and_Generic_8000_are_checked_where_the_return_holds_them(parent As String, part As String, rule As String)
+        Staff("E1", "Alice Able", "F", "TCH", "TCHR")
+        Open()
+        Dim check As New SWFCErrorReport
+        check.GetReportData("SCH1")
+        check.Report.SelectSingleNode(parent).InnerXml &= part
+        check.InterrogateReport()
+        Assert.True(Boxes.Messages.Count = 0, String.Join(vbLf, Boxes.Messages))
+        Assert.Contains(rule, check.VacancyDetails.Values.Concat(check.GenericDetails.Values).Select(Function(i) i.Rule))
     End Sub
 
     <Theory>

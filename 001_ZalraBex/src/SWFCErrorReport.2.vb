@@ -100,6 +100,7 @@ Partial Public Class SWFCErrorReport
             SWFCSummary.AddNode("VAC", parent:=SWFCSummary.GetNode("POST"), index:=VacancyCount)
             SWFCSummary.AddNode("POST_ID", _vac.Key, parent:=SWFCSummary.GetNode("VAC", VacancyCount))
             SWFCSummary.AddNode("POST_DESCRIPTION", _vac.Value, parent:=SWFCSummary.GetNode("VAC", VacancyCount))
+            VacancyCount += 1
         Next
 
         'Occasionals in Regular Service on Census Day 
@@ -114,6 +115,7 @@ Partial Public Class SWFCErrorReport
             SWFCSummary.AddNode("OCCP", parent:=SWFCSummary.GetNode("OCC"), index:=OccasionalCount)
             SWFCSummary.AddNode("OCC_CODE", _occ.Key, parent:=SWFCSummary.GetNode("OCCP", OccasionalCount))
             SWFCSummary.AddNode("OCC_COUNT", _occ.Value, parent:=SWFCSummary.GetNode("OCCP", OccasionalCount))
+            OccasionalCount += 1
         Next
         'Report Summary End 
 

@@ -107,7 +107,7 @@ Partial Public Class SWFCErrorReport
             SummaryData.TotalMaleStaff = Report.SelectNodes("Message/SchoolWorkforceMembers/SchoolWorkforceMember/StaffDetails/Sex[text()='M']").Count
 
             'How many of the staff are... other
-            SummaryData.TotalOtherStaff = Report.SelectNodes("Message/SchoolWorkforceMembers/SchoolWorkforceMember/StaffDetails/Sex[text()='']").Count
+            SummaryData.TotalOtherStaff = Report.SelectNodes("Message/SchoolWorkforceMembers/SchoolWorkforceMember/StaffDetails/Sex[.!='F' and .!='M']").Count
 
             errMgs = "after totals"
 
@@ -218,7 +218,7 @@ Partial Public Class SWFCErrorReport
         ' present.
         SummaryData.NoConsNoBasePay = Report.SelectNodes("Message/SchoolWorkforceMembers/SchoolWorkforceMember/ContractOrServiceGroup/ContractOrService/PostLevelDetails/Payments/BasePay").Count - Report.SelectNodes("Message/SchoolWorkforceMembers/SchoolWorkforceMember/ContractOrServiceGroup/ContractOrService/PostLevelDetails/Payments/BasePay[text()!='0']").Count
 
-        SummaryData.NoConsNoBaseDayDaily = Report.SelectNodes("Message/SchoolWorkforceMembers/SchoolWorkforceMember/ContractOrServiceGroup/ContractOrService/PostLevelDetails/Payments/BasePay").Count - Report.SelectNodes("Message/SchoolWorkforceMembers/SchoolWorkforceMember/ContractOrServiceGroup/ContractOrService/PostLevelDetails/Payments/BasePay[text()!='0']").Count
+        SummaryData.NoConsNoBaseDayDaily = Report.SelectNodes("Message/SchoolWorkforceMembers/SchoolWorkforceMember/ContractOrServiceGroup/ContractOrService/PostLevelDetails/Payments/BasePay").Count - Report.SelectNodes("Message/SchoolWorkforceMembers/SchoolWorkforceMember/ContractOrServiceGroup/ContractOrService/PostLevelDetails/Payments/BasePay[text()!='0' or ../../../DailyRate='Y']").Count
 
         ' Zero hours likewise means the exact text '0'.
         SummaryData.NoConsZeroHours = Report.SelectNodes("Message/SchoolWorkforceMembers/SchoolWorkforceMember/ContractOrServiceGroup/ContractOrService/PostLevelDetails/Hours/HoursPerWeek").Count - Report.SelectNodes("Message/SchoolWorkforceMembers/SchoolWorkforceMember/ContractOrServiceGroup/ContractOrService/PostLevelDetails/Hours/HoursPerWeek[text()!='0']").Count

@@ -103,10 +103,10 @@ Partial Public Class SWFCErrorReport
                     VacancyErrorID = VacancyErrorID + 1
                 End If
 
-                ' String.Contains is a substring test, so an empty VacancyPost also matches here.
-                ' Whenever Subject is non-empty and not NAP, exactly one of 7010 or 7020 is
-                ' raised.
-                If vacEl.SelectSingleNode("Subject").InnerText <> "" And vacEl.SelectSingleNode("Subject").InnerText <> "NAP" And "HDT DHT EXH AHT".Contains(vacEl.SelectSingleNode("VacancyPost").InnerText) Then
+                ' The post is matched against whole codes, so an empty or partial VacancyPost is
+                ' not a head post. Whenever Subject is non-empty and not NAP, exactly one of 7010
+                ' or 7020 is raised.
+                If vacEl.SelectSingleNode("Subject").InnerText <> "" And vacEl.SelectSingleNode("Subject").InnerText <> "NAP" And "HDT DHT EXH AHT".Split(" "c).Contains(vacEl.SelectSingleNode("VacancyPost").InnerText) Then
                     VacancyDetails.Add("VAC" & VacancyErrorID, New SWFCIssues With {.EmpID = "NA",
                               .Forename = "NA",
                               .Surname = "NA",
@@ -116,7 +116,7 @@ Partial Public Class SWFCErrorReport
                     VacancyErrorID = VacancyErrorID + 1
                 End If
 
-                If vacEl.SelectSingleNode("Subject").InnerText <> "" And vacEl.SelectSingleNode("Subject").InnerText <> "NAP" And Not "HDT DHT EXH AHT".Contains(vacEl.SelectSingleNode("VacancyPost").InnerText) Then
+                If vacEl.SelectSingleNode("Subject").InnerText <> "" And vacEl.SelectSingleNode("Subject").InnerText <> "NAP" And Not "HDT DHT EXH AHT".Split(" "c).Contains(vacEl.SelectSingleNode("VacancyPost").InnerText) Then
                     VacancyDetails.Add("VAC" & VacancyErrorID, New SWFCIssues With {.EmpID = "NA",
                               .Forename = "NA",
                               .Surname = "NA",
@@ -225,6 +225,7 @@ Partial Public Class SWFCErrorReport
                                     " and b.SUBMIT_SIR_RETURN <>'N' " &
                                     " where IsNull(ni_number, '') = '" & staffMem.NINumber.Replace("'", "''") & "'"
 
+                        Try
                         If JSLibrary.HRDataFunctions.gfncEnquiryRecordSet(SQLstring, dataReader, "") Then
                             With dataReader
                                 Do While Not .EOF
@@ -239,6 +240,9 @@ Partial Public Class SWFCErrorReport
                                 Loop
                             End With
                         End If
+                        Finally
+                            JSLibrary.HRDataFunctions.gsubCloseRecordSet(dataReader)
+                        End Try
                         ' This adds one summary issue per duplicated NI number, besides one STAFF
                         ' issue per matching database employee.
                         GenericDetails.Add("GEN" & GenericErrorID, New SWFCIssues With {.EmpID = "NA",
@@ -301,7 +305,7 @@ Partial Public Class SWFCErrorReport
                 End If
             Next
 
-            Dim edPsych As Xml.XmlElement = report.SelectSingleNode("EducationalPsychologists")
+            Dim edPsych As Xml.XmlElement = report.SelectSingleNode("Message//EducationalPsychologists")
             ' Rule 8000 fires when the FTE figure is equal to or above the part-time count.
             If edPsych IsNot Nothing AndAlso CInt(nullCheck(edPsych.SelectSingleNode("EdPsychsFTE"))) >= CInt(nullCheck(edPsych.SelectSingleNode("EdPsychsPT"))) Then
                 GenericDetails.Add("GEN" & GenericErrorID, New SWFCIssues With {.EmpID = "NA",
@@ -313,7 +317,7 @@ Partial Public Class SWFCErrorReport
                 GenericErrorID = GenericErrorID + 1
             End If
 
-            Dim head As Xml.XmlElement = report.SelectSingleNode("Header")
+            Dim head As Xml.XmlElement = report.SelectSingleNode("Message/Header")
             If head IsNot Nothing Then
                 ' The collection name must match exactly, including case.
                 If nullCheck(head.SelectSingleNode("CollectionDetails/Collection")) <> "School Workforce Census" Then

@@ -110,7 +110,7 @@ Partial Public Class SWFCErrorReport
                     End If
                 End If
                 'Qualification subjects should not be duplicated
-                If nullCheck(qa.GetElementsByTagName("QualificationSubject")(0)) = nullCheck(qa.GetElementsByTagName("QualificationSubject")(1)) Then
+                If nullCheck(qa.GetElementsByTagName("QualificationSubject")(0)) <> "" AndAlso nullCheck(qa.GetElementsByTagName("QualificationSubject")(0)) = nullCheck(qa.GetElementsByTagName("QualificationSubject")(1)) Then
                     QualificationDetails.Add("QUA" & QualificationErrorID, New SWFCIssues With {.EmpID = currentEmpID, .SeqID = GetID("seq_id", "PNLEMPQUA left join PNLQUAANL on PNLEMPQUA.ANALYSIS_ID = PNLQUAANL.CODE_ID",
                                                                                                                 currentEmpID, sCondition), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").
                     SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),

@@ -463,9 +463,8 @@ Partial Public Class SWFCErrorReport
             ' check for vacancies
             progress = "start vacancy checks"
             Dim VacancyItems As XmlElement
-            ' The path is relative to the document, so it matches only a root element named
-            ' Vacancies, unlike the "Message/..." paths above.
-            VacancyItems = Me.Report.SelectSingleNode("Vacancies")
+            ' Vacancies sit under the School element, as the template holds them.
+            VacancyItems = Me.Report.SelectSingleNode("Message/School/Vacancies")
             If Not VacancyItems Is Nothing Then CheckVacancyDetails(VacancyItems)
 
             ' add in anything from before that can be added from the data we have
@@ -475,6 +474,8 @@ Partial Public Class SWFCErrorReport
             MsgBox("There was an error interrogating the report.  Error: " & vbNewLine & ex.Message & vbNewLine & "Internal notes:" & progress)
             ' The second message shows the full exception text, including the stack trace.
             MsgBox(ex.ToString)
+        Finally
+            If enquireEmployeeRecordset IsNot Nothing Then gsubCloseRecordSet(enquireEmployeeRecordset)
         End Try
 
 
@@ -530,8 +531,8 @@ Partial Public Class SWFCErrorReport
 
     Public Sub PrintCrystalReport()
         ' create the report
+        Dim WFCdata As Object = Nothing
         Try
-            Dim WFCdata As Object
             Dim ReportParams As String = String.Empty
             ' load form lancher to select and open the correct forms
             WFCdata = CreateObject("jsenvironment.FormLauncher")
@@ -558,12 +559,12 @@ Partial Public Class SWFCErrorReport
             ' print rteports
             CreateSummaryData()
             OpenedForm.XMLReport(ReportParams, LatestDataXML)
-            ' This is reached only when every step above succeeds.
-            If WFCdata.GetType().IsCOMObject Then Call System.Runtime.InteropServices.Marshal.FinalReleaseComObject(WFCdata)
 
         Catch ex As Exception
             MsgBox(ex.Message.ToString)
             MsgBox(ex.ToString)
+        Finally
+            If WFCdata IsNot Nothing AndAlso WFCdata.GetType().IsCOMObject Then Call System.Runtime.InteropServices.Marshal.FinalReleaseComObject(WFCdata)
         End Try
     End Sub
 
