@@ -127,6 +127,44 @@ Public Class CensusTests
         Assert.Single(Directory.GetFiles(folder, "*.xml"))
     End Sub
 
+    ' Vacancy files as spreadsheets save them: empty, a trailing comma, an ampersand in a subject.
+    <Theory>
+    <InlineData("", "")>
+    <InlineData("Loc,Post,Subject,Tenure,Filled,Advertised|A01,TCH,MAT,P,N,Y,", "TCH,MAT,P,N,Y")>
+    <InlineData("Loc,Post,Subject,Tenure,Filled,Advertised|A01,TCH,D&T,P,N,Y", "TCH,D&T,P,N,Y")>
+    Public Sub SubmitWritesTheVacanciesTheFileHolds(csv As String, vacancies As String)
+        Dim path = IO.Path.Combine(folder, "vacancies.csv")
+        File.WriteAllText(path, csv.Replace("|", vbLf))
+        Dim form = OpenSubmit()
+        Ctl(Of TextBox)(form, "txtVacPath").Text = path
+        Assert.Single(Submit(form, folder, "A01"))   ' the confirmation only
+        Dim doc = Saved(IO.Path.Combine(folder, "A01 - School Workforce Census.xml"))
+        Assert.Equal(vacancies, String.Join(",", doc.SelectNodes("Message/School/Vacancies/Vacancy/*").Cast(Of XmlNode).Select(Function(n) n.InnerText)))
+    End Sub
+
+    ' A header setting missing from the control table leaves only its own element blank (and so removed).
+    <Fact>
+    Public Sub CensusHeaderWritesTheSettingsThatExist()
+        TestDatabase.Exec("DELETE FROM ADMCNTRL WHERE PARAM_ID = 'SWCSER'")
+        Dim doc = Census(New XMLCreator, "A01")
+        Assert.Null(doc.SelectSingleNode("Message/Header/Source/SerialNo"))
+        Assert.Equal({"T", "T", "T", "T"}, doc.SelectNodes("Message/SchoolWorkforceModules/*").Cast(Of XmlNode).Select(Function(n) n.InnerText))
+    End Sub
+
+    ' A post's additional payment with no start or no end period, and in a census dated 29 February.
+    <Theory>
+    <InlineData("2025", "11", "06", Nothing, "202612")>
+    <InlineData("2025", "11", "06", "202501", Nothing)>
+    <InlineData("2024", "02", "29", "202401", "202412")>
+    Public Sub CensusWritesThePostsAdditionalPayments(year As String, month As String, day As String, startPeriod As String, endPeriod As String)
+        TestDatabase.Exec("UPDATE ADMCNTRL SET PARAM_VALUE = CASE PARAM_ID WHEN 'SWCYEAR' THEN ? WHEN 'SWCMONTH' THEN ? ELSE ? END WHERE PARAM_ID IN ('SWCYEAR', 'SWCMONTH', 'SWCDATE')", year, month, day)
+        JSLibrary.HRDataFunctions.gSetParameter("", "PAY", "SWCCONAP", "F")
+        TestDatabase.Exec("INSERT INTO PAYPAYDED (VARIATION_ID, CODE_ID, SWC_ID) VALUES ('1', 'TLR2', 'TLR')")
+        TestDatabase.Exec("INSERT INTO PAYEMPINP (VARIATION_ID, EMP_ID, SEQ_ID, EMPHST_SEQ_ID, PAYROLL_ID, START_PERIOD, END_PERIOD, START_DATE, DEF_VALUE) VALUES ('1', 'E001', 1, 1, 'TLR2', ?, ?, '2023-09-01', 1500)", startPeriod, endPeriod)
+        Dim doc = Census(New XMLCreator, "A01")
+        Assert.Equal("TLR,1500.00,2023-09-01", String.Join(",", doc.SelectNodes("//AdditionalPayment/*").Cast(Of XmlNode).Select(Function(n) n.InnerText)))
+    End Sub
+
     <Fact>
     Public Sub SubmitRefusesLocationsOfDifferentEstablishments()
         TestDatabase.Exec("UPDATE PNLLOCS SET ESTABLISHMENT = '4002' WHERE CODE_ID = 'A02'")

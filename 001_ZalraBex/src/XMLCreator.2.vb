@@ -17,9 +17,9 @@ Partial Public Class XMLCreator : Implements IDisposable
             Return
         End Try
 
-        Dim strLine As String = objStreamReader.ReadLine()
+        Dim strLine As String = objStreamReader.ReadLine() & ""
         ' The first line is the header. Its field count sets the number of columns, and its text
-        ' is not used.
+        ' is not used. An empty file gives an empty header and adds no vacancies.
         Dim aryColumne As String() = strLine.Split(","c)
         Dim dt As New DataTable()
         For Each item In aryColumne
@@ -37,11 +37,12 @@ Partial Public Class XMLCreator : Implements IDisposable
             End If
             dr = dt.NewRow()
             ' A line with fewer fields than the header leaves the remaining columns as DBNull,
-            ' which the checks below turn into empty elements. A line with more fields than the
-            ' header makes the ItemArray assignment throw.
-            dr.ItemArray = strLine.Split(","c)
+            ' which the checks below turn into empty elements. Fields beyond the header's count
+            ' are dropped.
+            dr.ItemArray = strLine.Split(","c).Take(dt.Columns.Count).ToArray()
             dt.Rows.Add(dr)
         Loop
+        objStreamReader.Close()
         Try
             Dim bDataTableHasRows As Boolean = False
             If dt.Rows.Count > 0 Then
@@ -59,32 +60,32 @@ Partial Public Class XMLCreator : Implements IDisposable
                     For Each foundRow As DataRow In foundEmpRows
                         'Pick the elements you need from the filtered data and add them to the XML
                         If Not IsDBNull(foundRow(1)) Then
-                            CopyVA.GetElementsByTagName("VacancyPost")(0).InnerXml = fncTrim(foundRow(1))
+                            CopyVA.GetElementsByTagName("VacancyPost")(0).InnerText = fncTrim(foundRow(1))
                         Else
                             CopyVA.GetElementsByTagName("VacancyPost")(0).InnerXml = ""
                         End If
                         'subject
                         If Not IsDBNull(foundRow(2)) Then
-                            CopyVA.GetElementsByTagName("Subject")(0).InnerXml = fncTrim(foundRow(2))
+                            CopyVA.GetElementsByTagName("Subject")(0).InnerText = fncTrim(foundRow(2))
                         Else
                             CopyVA.GetElementsByTagName("Subject")(0).InnerXml = ""
                         End If
 
                         'tenure type
                         If Not IsDBNull(foundRow(3)) Then
-                            CopyVA.GetElementsByTagName("Tenure")(0).InnerXml = fncTrim(foundRow(3))
+                            CopyVA.GetElementsByTagName("Tenure")(0).InnerText = fncTrim(foundRow(3))
                         Else
                             CopyVA.GetElementsByTagName("Tenure")(0).InnerXml = ""
                         End If
                         'vacancy temp filled
                         If Not IsDBNull(foundRow(4)) Then
-                            CopyVA.GetElementsByTagName("VacancyTemporarilyFilled")(0).InnerXml = fncTrim(foundRow(4))
+                            CopyVA.GetElementsByTagName("VacancyTemporarilyFilled")(0).InnerText = fncTrim(foundRow(4))
                         Else
                             CopyVA.GetElementsByTagName("VacancyTemporarilyFilled")(0).InnerXml = ""
                         End If
                         'is vacancy advertised
                         If Not IsDBNull(foundRow(5)) Then
-                            CopyVA.GetElementsByTagName("VacancyAdvertised")(0).InnerXml = fncTrim(foundRow(5))
+                            CopyVA.GetElementsByTagName("VacancyAdvertised")(0).InnerText = fncTrim(foundRow(5))
                         Else
                             CopyVA.GetElementsByTagName("VacancyAdvertised")(0).InnerXml = ""
                         End If
@@ -107,9 +108,9 @@ Partial Public Class XMLCreator : Implements IDisposable
 
 
     Public Sub HeadUpdates(ByVal doc As XmlDocument)
+        Dim m_rsEnquiry As New ADODB.Recordset
         Try
             Dim booRecords As Boolean = False
-            Dim m_rsEnquiry As New ADODB.Recordset
             ' Apostrophes in VARIATION_ID are doubled so they stay inside the SQL string literal.
             Dim strSQLHD As String = "Select * from ADMCNTRL WHERE Variation_ID = '" & Replace(VARIATION_ID, "'", "''") & "'"
 
@@ -131,10 +132,11 @@ Partial Public Class XMLCreator : Implements IDisposable
                 'Reference Date and Year
                 m_rsEnquiry.MoveFirst()
                 ' Find searches forward from the current record, so MoveFirst comes before each
-                ' lookup. The param_id check confirms the cursor landed on the wanted setting and
+                ' lookup. A missing setting leaves the cursor at EOF, and that element is left as
+                ' it is. The param_id check confirms the cursor landed on the wanted setting and
                 ' not on some other row.
                 m_rsEnquiry.Find("param_id = 'SWCYEAR'")
-                If Not IsDBNull(m_rsEnquiry.Fields("param_value").Value) And m_rsEnquiry.Fields("param_id").Value.Trim = "SWCYEAR" Then
+                If Not m_rsEnquiry.EOF AndAlso Not IsDBNull(m_rsEnquiry.Fields("param_value").Value) AndAlso m_rsEnquiry.Fields("param_id").Value.Trim = "SWCYEAR" Then
                     doc.GetElementsByTagName("Year")(0).innerXml = m_rsEnquiry.Fields("param_value").Value
                 End If
 
@@ -150,35 +152,35 @@ Partial Public Class XMLCreator : Implements IDisposable
                 'Serial Number
                 m_rsEnquiry.MoveFirst()
                 m_rsEnquiry.Find("param_id = 'SWCSER'")
-                If Not IsDBNull(m_rsEnquiry.Fields("param_id").Value) And m_rsEnquiry.Fields("param_id").Value.Trim = "SWCSER" Then
+                If Not m_rsEnquiry.EOF AndAlso Not IsDBNull(m_rsEnquiry.Fields("param_value").Value) AndAlso m_rsEnquiry.Fields("param_id").Value.Trim = "SWCSER" Then
                     doc.GetElementsByTagName("SerialNo")(0).innerXml = m_rsEnquiry.Fields("param_value").Value
                 End If
 
                 'Contract or Service inc
                 m_rsEnquiry.MoveFirst()
                 m_rsEnquiry.Find("param_id = 'SWCCON'")
-                If Not IsDBNull(m_rsEnquiry.Fields("param_id").Value) And m_rsEnquiry.Fields("param_id").Value.Trim = "SWCCON" Then
+                If Not m_rsEnquiry.EOF AndAlso Not IsDBNull(m_rsEnquiry.Fields("param_value").Value) AndAlso m_rsEnquiry.Fields("param_id").Value.Trim = "SWCCON" Then
                     doc.GetElementsByTagName("ContractOrServiceIncluded")(0).innerXml = m_rsEnquiry.Fields("param_value").Value
                 End If
 
                 'Absences included
                 m_rsEnquiry.MoveFirst()
                 m_rsEnquiry.Find("param_id = 'SWCABS'")
-                If Not IsDBNull(m_rsEnquiry.Fields("param_id").Value) And m_rsEnquiry.Fields("param_id").Value.Trim = "SWCABS" Then
+                If Not m_rsEnquiry.EOF AndAlso Not IsDBNull(m_rsEnquiry.Fields("param_value").Value) AndAlso m_rsEnquiry.Fields("param_id").Value.Trim = "SWCABS" Then
                     doc.GetElementsByTagName("AbsencesIncluded")(0).innerXml = m_rsEnquiry.Fields("param_value").Value
                 End If
 
                 'Curriculums included
                 m_rsEnquiry.MoveFirst()
                 m_rsEnquiry.Find("param_id = 'SWCCUR'")
-                If Not IsDBNull(m_rsEnquiry.Fields("param_id").Value) And m_rsEnquiry.Fields("param_id").Value.Trim = "SWCCUR" Then
+                If Not m_rsEnquiry.EOF AndAlso Not IsDBNull(m_rsEnquiry.Fields("param_value").Value) AndAlso m_rsEnquiry.Fields("param_id").Value.Trim = "SWCCUR" Then
                     doc.GetElementsByTagName("CurriculumsIncluded")(0).innerXml = m_rsEnquiry.Fields("param_value").Value
                 End If
 
                 'qualifications included
                 m_rsEnquiry.MoveFirst()
                 m_rsEnquiry.Find("param_id = 'SWCQUA'")
-                If Not IsDBNull(m_rsEnquiry.Fields("param_id").Value) And m_rsEnquiry.Fields("param_id").Value.Trim = "SWCQUA" Then
+                If Not m_rsEnquiry.EOF AndAlso Not IsDBNull(m_rsEnquiry.Fields("param_value").Value) AndAlso m_rsEnquiry.Fields("param_id").Value.Trim = "SWCQUA" Then
                     doc.GetElementsByTagName("QualificationsIncluded")(0).innerXml = m_rsEnquiry.Fields("param_value").Value
                 End If
             Else
@@ -187,11 +189,11 @@ Partial Public Class XMLCreator : Implements IDisposable
                 MsgBox(m_rsEnquiry.Fields("param_id").Value.Trim & " " & m_rsEnquiry.Fields("param_value").Value)
             End If
 
-            Call gsubCloseRecordSet(m_rsEnquiry)
-
         Catch ex As Exception
             JSMessage.CallHandler.JSMsg(JSMessage.ErrorCode.ErrorCodes.FATAL, "Some of the required parameters have not been set - This may produce inaccurate results", "Parameters not set", "Parameters not set", Nothing, Nothing)
             MsgBox("There was an error processing the Header data.  The error detected was: " & vbNewLine & ex.Message.ToString)
+        Finally
+            Call gsubCloseRecordSet(m_rsEnquiry)
         End Try
     End Sub
 

@@ -16,13 +16,13 @@ Partial Public Class XMLCreator
     ''' remaining rows.
     ''' </summary>
     Private Sub ContractUpdates(ByRef CopyCO As XmlElement, ByRef rsPNLEMPMST As ADODB.Recordset, ByRef CopyHR As XmlElement, ByRef CopyADDPAY As XmlElement)
+        Dim rsPayUpdates As New ADODB.Recordset
         Try
             'To equal changes in WTE Factor and hours per week salary and wte factor might be updated throughout the year
             Dim bFound As Boolean = False
             Dim SearchStr As String = Nothing
             Dim bCheck As Boolean = True
             Dim AddPayDesc As New ArrayList
-            Dim rsPayUpdates As New ADODB.Recordset
 
             'Take into account location
             If ELocation <> "" Or ELocation Is Nothing = False Then
@@ -178,6 +178,7 @@ Partial Public Class XMLCreator
                                             rsPNLJOB.MoveNext()
                                         Loop
                                     End If
+                                    HRDataFunctions.gsubCloseRecordSet(rsPNLJOB)
 
                                 End If
                             Else
@@ -204,6 +205,7 @@ Partial Public Class XMLCreator
                                             rsPNLJOB2.MoveNext()
                                         Loop
                                     End If
+                                    HRDataFunctions.gsubCloseRecordSet(rsPNLJOB2)
 
                                 End If
                             Else
@@ -534,13 +536,14 @@ Partial Public Class XMLCreator
 
 
 
-                HRDataFunctions.gsubCloseRecordSet(rsPayUpdates)
             End If
 
         Catch ex As Exception
             ' Contracts appended before the failure stay in CopyHR. The message box blocks until
             ' it is dismissed, and then the next employee is processed.
             MsgBox("There was an error processing the Contracts.  The current employee is: " & rsPNLEMPMST.Fields("emp_id").Value.ToString & ".  The error detected was:  " & vbNewLine & ex.Message.ToString)
+        Finally
+            HRDataFunctions.gsubCloseRecordSet(rsPayUpdates)
         End Try
     End Sub
 

@@ -11,10 +11,10 @@ Partial Public Class XMLCreator
     Private Sub AddAdditionalPayments(ByRef CopyCO As Xml.XmlElement, ByRef rsPNLEMPHST As ADODB.Recordset, ByRef CopyADDPAY As Xml.XmlElement, ByRef payments As ArrayList)
         ' Any exception is caught and shown to the user. Entries already appended stay in CopyCO,
         ' and the rest of this post's rows are skipped.
+        Dim rsPayments As New ADODB.Recordset
         Try
             Dim strSQL As String = Nothing
             Dim strTemplateId As String = Nothing
-            Dim rsPayments As New ADODB.Recordset
             Dim PayYearStartDate As Date = Nothing
             Dim varPayment_Type As String
             Dim varTableAud As String
@@ -66,7 +66,7 @@ Partial Public Class XMLCreator
 
 
             'get assumed start and end dates for payments (regular)
-            PayYearStartDate = CDate(CStr(RefDate.Day) & "/" & CStr(RefDate.Month) & "/" & CStr(RefDate.Year - 1))
+            PayYearStartDate = RefDate.AddYears(-1)
             ' Despite its name, this is the end of the window, the reference date itself. The
             ' window start is PayYearStartDate, one year earlier.
             dtePayYearStart = RefDate
@@ -170,7 +170,7 @@ Partial Public Class XMLCreator
                     End If
 
                     'If the payment starts after the assumed end period, then ignore it
-                    If blnValidPayment AndAlso Not String.IsNullOrEmpty(CStr(rsPayments.Fields("START_PERIOD").Value)) And strPAYEndPeriodID <> Nothing Then
+                    If blnValidPayment AndAlso Not String.IsNullOrEmpty(rsPayments.Fields("START_PERIOD").Value.ToString) And strPAYEndPeriodID <> Nothing Then
                         ' Period IDs are compared as strings. This matches time order only while
                         ' every ID has the same fixed-width year-then-period form.
                         If rsPayments.Fields("START_PERIOD").Value > strPAYEndPeriodID Then
@@ -178,7 +178,7 @@ Partial Public Class XMLCreator
                         End If
                     End If
                     'If the payment ends before the assumed start period, then ignore it
-                    If blnValidPayment AndAlso Not String.IsNullOrEmpty(CStr(rsPayments.Fields("END_PERIOD").Value)) And strPAYPeriodID <> Nothing Then
+                    If blnValidPayment AndAlso Not String.IsNullOrEmpty(rsPayments.Fields("END_PERIOD").Value.ToString) And strPAYPeriodID <> Nothing Then
                         If rsPayments.Fields("END_PERIOD").Value < strPAYPeriodID Then
                             blnValidPayment = False
                         End If
@@ -262,12 +262,13 @@ Partial Public Class XMLCreator
 
                 Loop
 
-                HRDataFunctions.gsubCloseRecordSet(rsPayments)
             End If
 
 
         Catch ex As Exception
             MsgBox("There was an error processing the Additional Payments.  The current employee is: " & rsPNLEMPHST.Fields("emp_id").Value.ToString & ".  The error detected was:  " & vbCrLf & ex.Message.ToString & vbCrLf & ex.StackTrace.ToString)
+        Finally
+            HRDataFunctions.gsubCloseRecordSet(rsPayments)
         End Try
 
     End Sub
