@@ -263,13 +263,15 @@ Public Class CensusTests
         Assert.Equal({"NOBT"}, doc.SelectNodes("//Ethnicity").Cast(Of XmlNode).Select(Function(n) n.InnerText))
     End Sub
 
-    ' Rules: the agency file. A data row ending in a comma is read as its fields.
-    <Fact>
-    Public Sub AgencyRowWithATrailingCommaIsRead()
+    ' Rules: the agency file. An empty file adds nothing; a data row ending in a comma is read as its fields.
+    <Theory>
+    <InlineData("", "")>
+    <InlineData("Loc,Category,Count|A01,TA,2,|", "TA,2")>
+    Public Sub AgencyFileRowsAreRead(csv As String, counts As String)
         Dim agency = IO.Path.Combine(folder, "agency.csv")
-        File.WriteAllText(agency, "Loc,Category,Count" & vbLf & "A01,TA,2," & vbLf)
+        File.WriteAllText(agency, csv.Replace("|", vbLf))
         Dim doc As XmlDocument = Nothing
         Assert.Empty(ModalWindows.Run(Sub() doc = New XMLCreator().Load(Template(), "", agency, "A01"), "OK"))
-        Assert.Equal({"TA", "2"}, doc.SelectNodes("//AgencyTPsupportCount/*").Cast(Of XmlNode).Select(Function(n) n.InnerText))
+        Assert.Equal(counts, String.Join(",", doc.SelectNodes("//AgencyTPsupportCount/*").Cast(Of XmlNode).Select(Function(n) n.InnerText)))
     End Sub
 End Class

@@ -433,10 +433,10 @@ Partial Public Class XMLCreator
 
         Dim sColumns As String
         'first row contains column names.
-        sColumns = sr.ReadLine()
+        sColumns = sr.ReadLine() & ""
         ' The header row only sets the column count. The names are ignored, so the columns get the
-        ' default names Column1, Column2 and so on. An empty file leaves sColumns Nothing and
-        ' Split throws.
+        ' default names Column1, Column2 and so on. An empty file gives an empty header and no
+        ' rows.
         Dim headers As String() = sColumns.Split(","c)
         'Create the datatable.
         Dim dt As New DataTable()
