@@ -138,10 +138,16 @@ Public Class CensusTests
 
     <Fact>
     Public Sub SubmitWithNoLocationCheckedWritesOneFilePerLocation()
+        ' Each file has its own establishment; another company's locations (one reusing A01) are left out.
+        TestDatabase.Exec("UPDATE PNLLOCS SET ESTABLISHMENT = '4002' WHERE CODE_ID = 'A02'")
+        TestDatabase.Exec("INSERT INTO PNLLOCS (VARIATION_ID, CODE_ID, DESCRIPTION, ESTABLISHMENT) VALUES ('2', 'A01', 'South School', '5001'), ('2', 'B01', 'South Annex', '5002')")
         Dim form = OpenSubmit()
         Submit(form, folder)
         Assert.Equal({"Smith"}, Surnames(Saved(IO.Path.Combine(folder, "A01 - School Workforce Census.xml"))))
-        Assert.Equal({"Jones"}, Surnames(Saved(IO.Path.Combine(folder, "A02 - School Workforce Census.xml"))))
+        Dim annex = Saved(IO.Path.Combine(folder, "A02 - School Workforce Census.xml"))
+        Assert.Equal({"Jones"}, Surnames(annex))
+        Assert.Equal("4002", annex.SelectSingleNode("Message/Header/Source/Estab").InnerText)
+        Assert.Equal(2, Directory.GetFiles(folder, "*.xml").Length)
     End Sub
 
     ' Z3, opened from the submit screen's Select Query button.
@@ -183,15 +189,23 @@ Public Class CensusTests
         Assert.Equal({"Smith"}, Surnames(doc))
     End Sub
 
-    ' Z12
-    <Fact>
-    Public Sub GenerateSWFCTransformsTheHRTables()
-        Directory.CreateDirectory("C:/temp")   ' where it saves its input, C:\temp\myTemplate.xml (under Mono: in the working folder)
-        Dim doc = XMLSync.GenerateSWFC(Template())
-        Assert.Equal("SWFCDataSet", doc.DocumentElement.Name)
-        Assert.Equal({"E001", "E002", "E003", "E004", "E005"}, doc.SelectNodes("SWFCDataSet/PNLEMPMST/EMP_ID").Cast(Of XmlNode).Select(Function(n) n.InnerText))
-        Assert.Equal("SICK", doc.SelectSingleNode("SWFCDataSet/PNLEMPMST[EMP_ID='E001']/PNLEMPABS/ABSENT_ID").InnerText)
-        Assert.True(File.Exists("C:/temp/myTemplate.xml"))
+    ' Z12, run in the program's folder and in another one that has no C:\temp.
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub GenerateSWFCTransformsTheHRTables(inProgramFolder As Boolean)
+        Dim current = Environment.CurrentDirectory
+        If Not inProgramFolder Then Environment.CurrentDirectory = folder
+        Try
+            If inProgramFolder Then Directory.CreateDirectory("C:/temp")   ' where it saves its input, C:\temp\myTemplate.xml (under Mono: in the working folder)
+            Dim doc = XMLSync.GenerateSWFC(Template())
+            Assert.Equal("SWFCDataSet", doc.DocumentElement.Name)
+            Assert.Equal({"E001", "E002", "E003", "E004", "E005"}, doc.SelectNodes("SWFCDataSet/PNLEMPMST/EMP_ID").Cast(Of XmlNode).Select(Function(n) n.InnerText))
+            Assert.Equal("SICK", doc.SelectSingleNode("SWFCDataSet/PNLEMPMST[EMP_ID='E001']/PNLEMPABS/ABSENT_ID").InnerText)
+            Assert.Equal(inProgramFolder, File.Exists("C:/temp/myTemplate.xml"))
+        Finally
+            Environment.CurrentDirectory = current
+        End Try
     End Sub
 
     ' Builds the return as the forms do, failing on any message the build shows.

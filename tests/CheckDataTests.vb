@@ -108,6 +108,7 @@ Public Class CheckDataTests
         Exec("UPDATE PNLEMPMST SET NI_NUMBER = NULL WHERE EMP_ID = 'E2'")
         Exec("UPDATE PNLEMPMSTX SET QTS_ID = NULL WHERE EMP_ID = 'E3'")
         Exec("INSERT INTO PNLEMPHST (VARIATION_ID, EMP_ID, SEQ_ID, LOC_ID, START_DATE, END_DATE, SOC_ID) VALUES (?, 'E3', 203, 'SCH1', '2010-09-01', '2012-08-31', 'TCH')", Variation)
+        Exec("UPDATE PNLEMPMSTX SET TEACH_NUMBER = '1000002' WHERE EMP_ID = 'E3'")
         Leaver("E5", "Eve", "Exton")
         Open()
         CheckSubmission()
@@ -118,6 +119,9 @@ Public Class CheckDataTests
         Assert.Equal({"PNLEMPHST|E3|103"}, Record())
         DoubleClick("lstNotInReport", Function(i) i.Text = "E5")
         Assert.Equal({"PNLEMPMST|E5|"}, Record())
+        ' A general issue (E2 and E3 share a teacher number) has no record: the user is told so.
+        DoubleClick("lstGeneralIssues", Function(i) i.SubItems(4).Text = "6500", "Historical working file payments cannot be updated")
+        Assert.Empty(Record())
     End Sub
 
     <Fact>
@@ -346,7 +350,7 @@ Public Class CheckDataTests
         Raise(Ctl(Of Control)(Screen, button), "OnClick", EventArgs.Empty)
     End Sub
 
-    Private Sub DoubleClick(list As String, pick As Func(Of ListViewItem, Boolean))
+    Private Sub DoubleClick(list As String, pick As Func(Of ListViewItem, Boolean), ParamArray messages() As String)
         Dim view = Ctl(Of ListView)(Screen, list)
         ' Open the list's group first, as the user does.
         For Each group In Ctl(Of Infragistics.Win.UltraWinExplorerBar.UltraExplorerBar)(Screen, "ControlContainer").Groups
@@ -357,7 +361,7 @@ Public Class CheckDataTests
         view.Items.Cast(Of ListViewItem).First(pick).Selected = True
         Raise(view, "OnDoubleClick", EventArgs.Empty)
         Application.DoEvents()
-        Assert.True(Boxes.Messages.Count = 0, String.Join(vbLf, Boxes.Messages))
+        Assert.True(Boxes.Messages.SequenceEqual(messages), String.Join(vbLf, Boxes.Messages))
     End Sub
 
     Private Shared Sub Raise(control As Control, handler As String, e As EventArgs)

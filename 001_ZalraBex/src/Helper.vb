@@ -227,10 +227,10 @@ Public Class XMLSync
 
 
             Dim xmlDoc1 = New XmlDataDocument(ds)
-            xmlDoc1.Save("C:\temp\myTemplate.xml")
+            Try : xmlDoc1.Save("C:\temp\myTemplate.xml") : Catch ex As Exception : End Try
 
             Dim xsl As XslTransform = New XslTransform
-            xsl.Load("temp.xsl")
+            xsl.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "temp.xsl"))
             Dim resdoc As XmlDocument = New XmlDocument
             resdoc.Load(xsl.Transform(xmlDoc1, Nothing))
 
@@ -441,7 +441,7 @@ Public Class Helper
         End If
         If SWC_Mth = "" Then SWC_Mth = "11"
         If IsNumeric(SWC_Day) Then
-            If CInt(SWC_Day) < 1 Or CInt(SWC_Day) > 31 Then SWC_Day = ""
+            If CInt(SWC_Day) < 1 Or CInt(SWC_Day) > Date.DaysInMonth(SWC_Yr, SWC_Mth) Then SWC_Day = ""
         Else
             SWC_Day = ""
         End If

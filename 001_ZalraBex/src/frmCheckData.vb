@@ -191,6 +191,7 @@ Public Class frmCheckData
         AddHandler lstAbsenceIssues.DoubleClick, AddressOf AllLists_DoubleClick
         AddHandler lstQualificationIssues.DoubleClick, AddressOf AllLists_DoubleClick
         AddHandler lstRoleIssues.DoubleClick, AddressOf AllLists_DoubleClick
+        AddHandler lstGeneralIssues.DoubleClick, AddressOf AllLists_DoubleClick
 
         ' Changing the location makes the summary and print out of date, until Check Submission
         ' runs again.

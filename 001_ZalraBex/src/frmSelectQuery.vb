@@ -78,8 +78,8 @@ Public Class frmSelectQuery
         Me.cboQuerySelect.DataSource = bind
 
         If gGetParameter("UK", "ADM", "SWFCQUERY", "", "") = String.Empty Then
-            ' This needs at least one query in the list. SelectedIndex 0 on an empty list throws.
-            cboQuerySelect.SelectedIndex = 0
+            ' With no saved query the list is empty and nothing is selected.
+            If combolist.Count > 0 Then cboQuerySelect.SelectedIndex = 0
         Else
             cboQuerySelect.SelectedValue = gGetParameter("UK", "ADM", "SWFCQUERY", "", "")
         End If
@@ -436,7 +436,7 @@ Public Class frmSelectQuery
                     If reader.Name = "s:AttributeType" Then
                         Dim fieldName As String = reader.GetAttribute("fieldname", ns)
                         Dim vOrdinal As Integer = 0
-                        If grid.Columns.Contains(fieldName) Then vOrdinal = grid.Columns(fieldName).Index
+                        If grid.Columns.Contains(fieldName) Then vOrdinal = grid.Columns(fieldName).Index Else Continue Do
                         Dim caption As String = reader.GetAttribute("caption", ns)
                         Dim position As String = reader.GetAttribute("columnposition", ns)
                         Dim width As String = reader.GetAttribute("columnwidth", ns)

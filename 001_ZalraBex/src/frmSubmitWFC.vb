@@ -72,11 +72,15 @@ Public Class frmSubmitWFC
                         Exit Sub
                     End If
 
-                    ' With no selection, every PNLLOCS row is processed and each file is named by
-                    ' its code_id.
+                    ' With no selection, every PNLLOCS row of the variation is processed and each
+                    ' file is named by its code_id.
                     If SelectedLocations = "" Then
-                        Dim sql As String = "Select code_id, description from pnllocs"
-                        Dim lRes = GetListFromSQL(sql)
+                        Dim sql As String = "Select code_id, description from pnllocs where variation_id = ?"
+                        Dim lRes As New Dictionary(Of String, String)
+                        Using cn As New OleDb.OleDbConnection(mobjEnvironment.ConnectionString), cmd As New OleDb.OleDbCommand(sql, cn)
+                            cmd.Parameters.Add("@VARIATION_ID", OleDb.OleDbType.VarChar, 10, "VARIATION_ID").Value = HRGlobalVariables.VARIATION_ID
+                            For Each row As DataRow In DBOperations.Select(cmd).Rows : lRes.Add(row(0), row(1)) : Next
+                        End Using
                         Dim schList As New List(Of String)
                         For Each ownerID In lRes.Keys
                             xmlDoc = GetReturnDoc(xmlTemplate, Me.txtVacPath.Text, Me.TxtAgencyPath.Text, ownerID, lblQualQuery.Tag)

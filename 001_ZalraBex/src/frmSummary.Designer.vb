@@ -1090,7 +1090,7 @@ Partial Class frmSummary
 		Me.lblQual.AutoSize = True
 		Me.lblQual.Location = New System.Drawing.Point(4, 0)
 		Me.lblQual.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-		Me.lblQual.Name = "Label28"
+		Me.lblQual.Name = "lblQual"
 		Me.lblQual.Size = New System.Drawing.Size(532, 17)
 		Me.lblQual.TabIndex = 0
 		Me.lblQual.Text = "Below are all the current Qualification codes in this submission with a count of each code: "
