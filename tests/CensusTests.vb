@@ -212,6 +212,14 @@ Public Class CensusTests
             ModalWindows.Run(Sub() dialog.ShowDialog(), "No Query")
             Assert.Equal("", dialog.SelectedQuery)
         End Using
+
+        ' With no saved queries and no stored choice the dialog still opens, with nothing to pick.
+        TestDatabase.Exec("DELETE FROM ADMGRIDH")
+        JSLibrary.HRDataFunctions.gSetParameter("UK", "ADM", "SWFCQUERY", "")
+        Using dialog As New frmSelectQuery
+            Assert.StartsWith("Select a Qualifying Query", ModalWindows.Run(Sub() dialog.ShowDialog(), "No Query").Single())
+            Assert.Equal(0, Ctl(Of ComboBox)(dialog, "cboQuerySelect").Items.Count)
+        End Using
     End Sub
 
     ' Z11

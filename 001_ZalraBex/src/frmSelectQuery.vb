@@ -73,7 +73,7 @@ Public Class frmSelectQuery
         Me.cboQuerySelect.DisplayMember = "Value"
         Me.cboQuerySelect.ValueMember = "Key"
 
-        Dim bind As New System.Windows.Forms.BindingSource(combolist, Nothing)
+        Dim bind As New BindingSource(combolist, Nothing)
 
         Me.cboQuerySelect.DataSource = bind
 

@@ -1,5 +1,5 @@
 ' Stand-in for the Windows behaviour of System.Windows.Forms.BindingSource over a collection that is
-' not an IList (frmSummary binds its Dictionary breakdowns): Windows binds it as a list of its item
+' not an IList (frmSummary binds its Dictionary breakdowns, frmSelectQuery its saved queries): Windows binds it as a list of its item
 ' type, even when it is empty; Mono's BindingSource throws NullReferenceException on an empty one.
 ' Compiled into 001 off Windows only, as ZalraBex.BindingSource, which VB finds before the import.
 Imports System.Collections
