@@ -256,7 +256,7 @@ Partial Public Class XMLCreator
                 '***START new date range check code.***
                 'Employees who started after the reference date or left before the start of the census year are not added to the new XML.
                 If IsDBNull(rsEMPS.Fields("date_start").Value) = False Then
-                    If doc.GetElementsByTagName("Year")(0).InnerXml IsNot Nothing Then
+                    If doc.GetElementsByTagName("Year")(0).InnerXml <> "" Then
                         Dim RedDateObj As New DateTime
                         ' If ReferenceDate does not parse, the start-date check is skipped and the
                         ' employee stays valid.
