@@ -215,7 +215,7 @@ Public Class CheckDataTests
         Staff("E1", "Alice Able", "F", "TCH", "TCHR")
         Exec("UPDATE PNLEMPMST SET DATE_BIRTH = ? WHERE EMP_ID = 'E1'", If(age Is Nothing, Nothing, Today.AddYears(-CInt(age)).ToString("yyyy-MM-dd")))
         Exec("UPDATE PNLEMPMSTX SET QTS_ID = ?, EYTS_ID = ?, QLTS_ID = ?, HLTA_ID = ?, NQTS_ID = ?, DATE_START_AGE = '1' WHERE EMP_ID = 'E1'", status, status, status, status, nqt)
-        Assert.Equal(rules, String.Join(" ", Issues().Select(Function(i) i.Split("|"c)(2)).Where(Function(r) {"4235Q", "4236Q", "4237Q", "4245", "4260"}.Contains(r))))
+        Assert.Equal(rules, Fired("4235Q", "4236Q", "4237Q", "4245", "4260"))
     End Sub
 
     <Fact>
@@ -238,7 +238,7 @@ Public Class CheckDataTests
         Staff("E1", "Alice Able", "F", post, "TCHR")
         Exec("UPDATE PNLEMPMSTX SET QTS_ID = ? WHERE EMP_ID = 'E1'", qts)
         Exec("UPDATE PNLEMPHST SET SWC_PAY_RANGE = ? WHERE EMP_ID = 'E1'", payRange)
-        Assert.Equal(rules, String.Join(" ", Issues().Select(Function(i) i.Split("|"c)(2)).Where(Function(r) {"4470Q", "4480Q", "4490"}.Contains(r))))
+        Assert.Equal(rules, Fired("4470Q", "4480Q", "4490"))
     End Sub
 
     <Theory>
@@ -434,6 +434,11 @@ Public Class CheckDataTests
             found.AddRange(Rows("lst" & area & "Issues", 1, 4).Select(Function(r) area & "|" & r))
         Next
         Return found
+    End Function
+
+    ' Which of the given rules Check Submission raises, in list order, joined by spaces.
+    Private Function Fired(ParamArray rules() As String) As String
+        Return String.Join(" ", Issues().Select(Function(i) i.Split("|"c)(2)).Where(Function(r) rules.Contains(r)))
     End Function
 
     Private Function Rows(list As String, ParamArray columns() As Integer) As List(Of String)
