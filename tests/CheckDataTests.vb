@@ -197,6 +197,7 @@ Public Class CheckDataTests
     <Theory>
     <InlineData("AB123456C", False)>
     <InlineData("AB12X456C", True)>
+    <InlineData("JK65432", True)>
     Public Sub Staff_details_4150_NI_number_format(ni As String, fires As Boolean)
         Staff("E1", "Alice Able", "F", "TCH", "TCHR")
         Exec("UPDATE PNLEMPMST SET NI_NUMBER = ? WHERE EMP_ID = 'E1'", ni)

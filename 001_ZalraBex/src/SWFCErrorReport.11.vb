@@ -87,9 +87,9 @@ Partial Public Class SWFCErrorReport
             ' alphanumeric, "123456" is numeric, "C" is in A to D, and neither A nor B is barred,
             ' so no 4150. The suffix and the prefix letters are upper-cased for the tests.
             If nullCheck(staffElement.SelectSingleNode("NINumber")) <> "" Then
-                If nullCheck(staffElement.SelectSingleNode("NINumber")).Length < 9 OrElse Not Regex.IsMatch(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(0, 2), "^[a-zA-Z0-9]+$") Or
+                If nullCheck(staffElement.SelectSingleNode("NINumber")).Length < 9 OrElse (Not Regex.IsMatch(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(0, 2), "^[a-zA-Z0-9]+$") Or
                    Not IsNumeric(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(2, 6)) Or Not "A B C D".Contains(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(8, 1).ToUpper) Or
-                        "D F I Q U V".Contains(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(0, 1).ToUpper) Or "D F I Q U V".Contains(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(1, 1).ToUpper) Then
+                        "D F I Q U V".Contains(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(0, 1).ToUpper) Or "D F I Q U V".Contains(nullCheck(staffElement.SelectSingleNode("NINumber")).Substring(1, 1).ToUpper)) Then
                     StaffDetails.Add("STAFF" & StaffErrorID, New SWFCIssues With {.EmpID = currentEmpID,
                 .Forename = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")),
                 .Surname = nullCheck(staffElement.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")),
