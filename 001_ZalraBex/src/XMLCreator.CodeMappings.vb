@@ -35,7 +35,7 @@ Partial Public Class XMLCreator
                 Return "COVR"
             Case "1010" '"Confirmation of Service for Interns"
                 Return "OPRE"
-            ' GetRoleIdentByActivty also handles the deputing codes 1050 and 1051, so a change
+            ' GetRoleIdentByActivity also handles the deputing codes 1050 and 1051, so a change
             ' here should be matched there.
             Case "1051" '"Deputing as HM"
                 Return "DPHT"
@@ -106,7 +106,7 @@ Partial Public Class XMLCreator
             Case "1008"
                 Return "TASS"
             ' The appreciation codes 1052 to 1059 map to teacher posts here and to "TCH" in
-            ' GetRoleIdentByActivty, so the two lists should stay in step.
+            ' GetRoleIdentByActivity, so the two lists should stay in step.
             Case "1058", "1056", "1054", "1052", "1053", "1057", "1055", "1059" '"Appreciation"
                 Return "TCHR"
             Case "1012" '"Attending Other Courses"
@@ -143,7 +143,7 @@ Partial Public Class XMLCreator
     ''' Derives the role identifier from the activity code alone, apart from GetPost. The post and
     ''' role sets differ: 1004 is "LSEN" in GetPost but "TAS" here. Unlisted codes return "SUP".
     ''' </summary>
-    Private Function GetRoleIdentByActivty(ByVal activity As String) As String
+    Private Function GetRoleIdentByActivity(ByVal activity As String) As String
         Select Case activity
             Case "1051" '"Deputing as HM"
                 Return "DHT"

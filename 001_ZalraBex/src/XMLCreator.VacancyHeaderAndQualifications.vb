@@ -20,9 +20,9 @@ Partial Public Class XMLCreator : Implements IDisposable
         Dim strLine As String = objStreamReader.ReadLine() & ""
         ' The first line is the header. Its field count sets the number of columns, and its text
         ' is not used. An empty file gives an empty header and adds no vacancies.
-        Dim aryColumne As String() = strLine.Split(","c)
+        Dim aryColumns As String() = strLine.Split(","c)
         Dim dt As New DataTable()
-        For Each item In aryColumne
+        For Each item In aryColumns
             dt.Columns.Add(New DataColumn())
         Next
         ' Read the content of the file and load the content into the data Table.

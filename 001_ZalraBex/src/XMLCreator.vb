@@ -257,10 +257,10 @@ Partial Public Class XMLCreator
                 'Employees who started after the reference date or left before the start of the census year are not added to the new XML.
                 If IsDBNull(rsEMPS.Fields("date_start").Value) = False Then
                     If doc.GetElementsByTagName("Year")(0).InnerXml <> "" Then
-                        Dim RedDateObj As New DateTime
+                        Dim RefDateObj As New DateTime
                         ' If ReferenceDate does not parse, the start-date check is skipped and the
                         ' employee stays valid.
-                        If DateTime.TryParse(doc.GetElementsByTagName("ReferenceDate")(0).InnerXml, RedDateObj) Then
+                        If DateTime.TryParse(doc.GetElementsByTagName("ReferenceDate")(0).InnerXml, RefDateObj) Then
                             If fncTrim(rsEMPS.Fields("emp_id").Value).Contains("DEBUGEMP") Then
                                 MsgBox("The first if statement is true")
                             End If

@@ -126,13 +126,13 @@ Partial Class frmCheckData
         Me.RolReportItem = New System.Windows.Forms.ColumnHeader()
         Me.PayErrorCode = New System.Windows.Forms.ColumnHeader()
         Me.PayEmpID = New System.Windows.Forms.ColumnHeader()
-        Me.PayForname = New System.Windows.Forms.ColumnHeader()
+        Me.PayForename = New System.Windows.Forms.ColumnHeader()
         Me.PaySurname = New System.Windows.Forms.ColumnHeader()
         Me.PayRule = New System.Windows.Forms.ColumnHeader()
         Me.PayReportItem = New System.Windows.Forms.ColumnHeader()
         Me.ConErrorCode = New System.Windows.Forms.ColumnHeader()
         Me.ConEmpId = New System.Windows.Forms.ColumnHeader()
-        Me.ConForname = New System.Windows.Forms.ColumnHeader()
+        Me.ConForename = New System.Windows.Forms.ColumnHeader()
         Me.ConSurname = New System.Windows.Forms.ColumnHeader()
         Me.ConRule = New System.Windows.Forms.ColumnHeader()
         Me.ConReportItem = New System.Windows.Forms.ColumnHeader()
@@ -961,10 +961,10 @@ Partial Class frmCheckData
         Me.PayEmpID.DisplayIndex = 1
         Me.PayEmpID.Text = "Employee Ref"
         '
-        'PayForname
+        'PayForename
         '
-        Me.PayForname.DisplayIndex = 2
-        Me.PayForname.Text = "Forename"
+        Me.PayForename.DisplayIndex = 2
+        Me.PayForename.Text = "Forename"
         '
         'PaySurname
         '
@@ -991,10 +991,10 @@ Partial Class frmCheckData
         Me.ConEmpId.DisplayIndex = 1
         Me.ConEmpId.Text = "Employee Ref"
         '
-        'ConForname
+        'ConForename
         '
-        Me.ConForname.DisplayIndex = 2
-        Me.ConForname.Text = "Forename"
+        Me.ConForename.DisplayIndex = 2
+        Me.ConForename.Text = "Forename"
         '
         'ConSurname
         '
@@ -1199,13 +1199,13 @@ Partial Class frmCheckData
     Friend WithEvents RolReportItem As System.Windows.Forms.ColumnHeader
     Friend WithEvents PayErrorCode As System.Windows.Forms.ColumnHeader
     Friend WithEvents PayEmpID As System.Windows.Forms.ColumnHeader
-    Friend WithEvents PayForname As System.Windows.Forms.ColumnHeader
+    Friend WithEvents PayForename As System.Windows.Forms.ColumnHeader
     Friend WithEvents PaySurname As System.Windows.Forms.ColumnHeader
     Friend WithEvents PayRule As System.Windows.Forms.ColumnHeader
     Friend WithEvents PayReportItem As System.Windows.Forms.ColumnHeader
     Friend WithEvents ConErrorCode As System.Windows.Forms.ColumnHeader
     Friend WithEvents ConEmpId As System.Windows.Forms.ColumnHeader
-    Friend WithEvents ConForname As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ConForename As System.Windows.Forms.ColumnHeader
     Friend WithEvents ConSurname As System.Windows.Forms.ColumnHeader
     Friend WithEvents ConRule As System.Windows.Forms.ColumnHeader
     Friend WithEvents ConReportItem As System.Windows.Forms.ColumnHeader
