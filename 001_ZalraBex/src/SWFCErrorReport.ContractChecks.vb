@@ -28,23 +28,23 @@ Partial Public Class SWFCErrorReport
                 ' valCheck stays True unless ContractEnd parses as a date before ReferenceDate. An
                 ' empty or unparseable end therefore counts as a contract that has not ended.
                 ' Later rules use Not valCheck to mean "ended before the reference date".
-                Dim hasNoContractEnd As String = nullCheck(contractService.SelectSingleNode("ContractEnd"))
+                Dim contractEndText As String = nullCheck(contractService.SelectSingleNode("ContractEnd"))
 
-                If Date.TryParse(hasNoContractEnd, parsedDate) Then
+                If Date.TryParse(contractEndText, parsedDate) Then
                     'If there is,then use the below code for valCheck
                     If CDate(nullCheck(contractService.SelectSingleNode("ContractEnd"))) < ReferenceDate Then
                         valCheck = False
                     End If
                 End If
 
-                Dim hasStartDate As String = nullCheck(contractService.SelectSingleNode("ContractStart"))
+                Dim contractStartText As String = nullCheck(contractService.SelectSingleNode("ContractStart"))
 
 
                 ' hoursCountForWarning only receives the TryParse output.
                 Dim hoursCountForWarning As Double = 0
                 Dim x As Integer = 0
 
-                If Date.TryParse(hasStartDate, parsedDate) Then
+                If Date.TryParse(contractStartText, parsedDate) Then
                     ' The start date filter is added only when ContractStart parses. It is
                     ' formatted as yyyy-MM-dd to compare as text against IsNull(start_date, ''). A
                     ' salary of null or 0 in the table also matches, whatever BasePay holds.
@@ -98,9 +98,9 @@ Partial Public Class SWFCErrorReport
                     ContractDetails.Add("CON" & ContractErrorID, New SWFCIssues() With {.EmpID = currentEmpID, .SeqID = GetID("seq_id", "pnlemphst", currentEmpID, contractSeqIDList), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), .Rule = "4350", .SWFCitem = "ContractStart", .UpdateForm = ".frmMPNL010.A"})
                     ContractErrorID += 1
                 End If
-                Dim hasConractStart As String = nullCheck(contractService.SelectSingleNode("ContractStart"))
+                Dim contractStartValue As String = nullCheck(contractService.SelectSingleNode("ContractStart"))
                 Dim checkContractStartVal As Date
-                If Date.TryParse(hasConractStart, checkContractStartVal) Then
+                If Date.TryParse(contractStartValue, checkContractStartVal) Then
 
                     ' Reached only when ContractStart parses, so an unparseable start raises none
                     ' of the date rules in this block.

@@ -145,8 +145,8 @@ Partial Public Class SWFCErrorReport
 
     Private Sub CheckGenericDetails(report As Xml.XmlDocument)
         Try
-            Dim teachnums As New List(Of String), sltTrueStaff As New List(Of StaffMember), qualTrueStaff As New List(Of StaffMember), staffMem As StaffMember
-            Dim staffEl As Xml.XmlElement, sltEl As Xml.XmlNodeList, postEl As Xml.XmlNodeList
+            Dim teachnums As New List(Of String), seenStaff As New List(Of StaffMember), reportedStaff As New List(Of StaffMember), staffMem As StaffMember
+            Dim staffEl As Xml.XmlElement, qualificationEls As Xml.XmlNodeList, postEl As Xml.XmlNodeList
             Dim noSLT As Boolean = True, noQuals As Boolean = True
             'get all teacher numbers
             Dim teachList As Xml.XmlNodeList = report.GetElementsByTagName("TeacherNumber")
@@ -154,8 +154,8 @@ Partial Public Class SWFCErrorReport
             Dim validSBPList As Boolean = False
 
             For Each staffMemberEl As Xml.XmlElement In staffMemberEls
-                Dim noSLTCurrent As Boolean = False
-                Dim activeSBP As Boolean = True
+                Dim hasSLTCurrent As Boolean = False
+                Dim noCurrentSBP As Boolean = True
                 Dim hasSBPCurrent As Boolean = False
                 Dim validSBPCurrent As Boolean = False
 
@@ -163,20 +163,20 @@ Partial Public Class SWFCErrorReport
                 ' exception ends all remaining generic checks, including the header tests.
                 staffEl = staffMemberEl.SelectSingleNode("StaffDetails")
                 Dim contractEl As Xml.XmlElement = staffMemberEl.SelectSingleNode("ContractOrServiceGroup")
-                sltEl = staffMemberEl.SelectNodes("Qualifications/Qualification")
+                qualificationEls = staffMemberEl.SelectNodes("Qualifications/Qualification")
                 postEl = contractEl.SelectNodes("ContractOrService")
-                ' This is an exact, case-sensitive match, so "True" or "1" leaves noSLTCurrent
+                ' This is an exact, case-sensitive match, so "True" or "1" leaves hasSLTCurrent
                 ' False.
-                If nullCheck(staffEl.SelectSingleNode("SLT")) = "true" Then noSLTCurrent = True
+                If nullCheck(staffEl.SelectSingleNode("SLT")) = "true" Then hasSLTCurrent = True
 
                 For Each post As Xml.XmlElement In postEl
                     If nullCheck(post.SelectSingleNode("Post")) = "SBP" Then 'has SBP
                         hasSBPCurrent = True
-                        ' activeSBP starts True and is set False once any SBP post has no
+                        ' noCurrentSBP starts True and is set False once any SBP post has no
                         ' ContractEnd, or one on or after ReferenceDate. validSBPList records that
                         ' such a post exists anywhere in the return.
                         If nullCheck(post.SelectSingleNode("ContractEnd")) = "" Then  'SBP is active
-                            activeSBP = False
+                            noCurrentSBP = False
                             validSBPList = True
                         Else
                             Dim temp As String = nullCheck(post.SelectSingleNode("ContractEnd"))
@@ -186,7 +186,7 @@ Partial Public Class SWFCErrorReport
                                 ' still counts as current. An end date that fails to parse leaves
                                 ' the post not current.
                                 If CDate(nullCheck(post.SelectSingleNode("ContractEnd"))) >= ReferenceDate Then
-                                    activeSBP = False
+                                    noCurrentSBP = False
                                     validSBPList = True
                                 End If
                             End If
@@ -195,26 +195,25 @@ Partial Public Class SWFCErrorReport
                 Next
 
                 If hasSBPCurrent Then
-                    ' sltEl holds Qualification nodes, so this needs a current SBP post plus at
-                    ' least one qualification.
-                    If Not activeSBP AndAlso sltEl.Count <> 0 Then validSBPCurrent = True
+                    ' This needs a current SBP post plus at least one qualification.
+                    If Not noCurrentSBP AndAlso qualificationEls.Count <> 0 Then validSBPCurrent = True
                 End If
 
                 If hasSBPCurrent Then
-                    If noSLTCurrent AndAlso Not activeSBP Then noSLT = False
+                    If hasSLTCurrent AndAlso Not noCurrentSBP Then noSLT = False
                 End If
 
-                If hasSBPCurrent AndAlso Not activeSBP Then
+                If hasSBPCurrent AndAlso Not noCurrentSBP Then
                     If validSBPCurrent Then noQuals = False
                 End If
 
                 Dim empID As String = nullCheck(staffMemberEl.SelectSingleNode("empid"))
                 staffMem = New StaffMember With {.EmpId = empID, .NINumber = nullCheck(staffEl.SelectSingleNode("NINumber")), .Location = GetEmployeeLocation(empID)}
                 If staffMem.NINumber <> "" Then
-                    ' sltTrueStaff holds members already seen and qualTrueStaff those already
+                    ' seenStaff holds members already seen and reportedStaff those already
                     ' reported, as judged by ListContainsStaffMember. An NI number that appears
                     ' three times is reported once, on its second occurrence.
-                    If ListContainsStaffMember(staffMem, sltTrueStaff) And Not ListContainsStaffMember(staffMem, qualTrueStaff) Then
+                    If ListContainsStaffMember(staffMem, seenStaff) And Not ListContainsStaffMember(staffMem, reportedStaff) Then
                         'in Pandata
                         Dim dataReader As ADODB.Recordset = New ADODB.Recordset
                         ' The inner join drops employees without a PNLEMPMSTX row. Under SQL null
@@ -252,9 +251,9 @@ Partial Public Class SWFCErrorReport
                       .SWFCitem = "NINumber - " & staffMem.NINumber,
                       .UpdateForm = "NA"})
                         GenericErrorID = GenericErrorID + 1
-                        qualTrueStaff.Add(staffMem)
+                        reportedStaff.Add(staffMem)
                     Else
-                        sltTrueStaff.Add(staffMem)
+                        seenStaff.Add(staffMem)
                     End If
                 End If
             Next

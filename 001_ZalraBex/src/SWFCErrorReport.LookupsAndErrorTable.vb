@@ -229,22 +229,22 @@ Partial Public Class SWFCErrorReport
         Dim currentTime As String = ((String.Format("{0:HH:mm:ss}", DateTime.Now)))
         Dim currentDate As String = (String.Format("{0:MM/dd/yy}", DateTime.Now))
 
-        Dim sqlAqm As String
-        sqlAqm = "INSERT INTO PNLEMPSWCERR (VARIATION_ID, EMP_ID, SEQ_ID, U_VERSION, TRN_SEQ_ID, REPORT_DATE, TIME_STAMP, ENTITY_NAME, SWC_ITEM, SWC_RULE, NOTE_ID) VALUES "
+        Dim sqlInsert As String
+        sqlInsert = "INSERT INTO PNLEMPSWCERR (VARIATION_ID, EMP_ID, SEQ_ID, U_VERSION, TRN_SEQ_ID, REPORT_DATE, TIME_STAMP, ENTITY_NAME, SWC_ITEM, SWC_RULE, NOTE_ID) VALUES "
 
 
         For Each item As KeyValuePair(Of String, SWFCIssues) In items
             ' ENTITY_NAME comes from the first three characters of the dictionary key.
-            sqlAqm += String.Format("('{0}', '{1}', '{2}', '{3}', '{4}', '{5}', '{6}', '{7}', '{8}', '{9}', ''), ", mobjEnvironment.HREnvironment.CompanyCode,
+            sqlInsert += String.Format("('{0}', '{1}', '{2}', '{3}', '{4}', '{5}', '{6}', '{7}', '{8}', '{9}', ''), ", mobjEnvironment.HREnvironment.CompanyCode,
                                     Replace(item.Value.EmpID, "'", "''"), strNextSeq("PNL", "SEQ_ID"), "!", Replace(item.Value.SeqID, "'", "''"), currentDate, currentTime, GetEntity(item.Key.Substring(0, 3)),
                                     Replace(item.Value.SWFCitem, "'", "''"), Replace(item.Value.Rule, "'", "''"), "")
 
         Next
 
         ' Drops the ", " left after the last VALUES group.
-        sqlAqm = sqlAqm.Trim().Substring(0, sqlAqm.Length - 2)
+        sqlInsert = sqlInsert.Trim().Substring(0, sqlInsert.Length - 2)
 
-        Dim cmd = New OleDbCommand(sqlAqm, objCon)
+        Dim cmd = New OleDbCommand(sqlInsert, objCon)
 
         cmd.Connection.Open()
         Try

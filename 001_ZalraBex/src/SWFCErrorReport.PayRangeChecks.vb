@@ -13,7 +13,7 @@ Partial Public Class SWFCErrorReport
     Private Function CheckPayRange(ByVal payments As XmlNodeList, Status As Dictionary(Of String, String), currentempid As String, post As String, staff As XmlElement) As Boolean
         Try
             Dim cont As String = ""
-            Dim previousgradeExists As Boolean = False
+            Dim hasLDOrOTPayRange As Boolean = False
             For Each pay As XmlNode In payments
                 Dim ContractStart As String = nullCheck(pay.SelectSingleNode("ContractStart"))
                 Dim SDate As Date = Nothing
@@ -77,10 +77,10 @@ Partial Public Class SWFCErrorReport
 
                 ' Allow Learner driver and work on trial to have one grade only.
                 If "LD OT".Split(" "c).Contains(nullCheck(pay.SelectSingleNode("PayRange"))) Then
-                    previousgradeExists = True
+                    hasLDOrOTPayRange = True
                 End If
             Next
-            Return previousgradeExists
+            Return hasLDOrOTPayRange
         Catch ex As Exception
             ' Issues added before the failure stay in ContractDetails, and the caller gets False.
             MsgBox("Error occurred processing payrange data.  Employee: " & currentempid & ".  Error message: " & vbNewLine & ex.Message)

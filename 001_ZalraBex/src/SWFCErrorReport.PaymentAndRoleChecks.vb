@@ -63,14 +63,14 @@ Partial Public Class SWFCErrorReport
                 Dim errorRaised As Boolean = False
                 Dim errorHasNoFTE As Boolean = False
                 Dim errorHasNoPayFramework As Boolean = False
-                Dim errorHasNoPayRangeMinimum As Boolean = False
-                Dim errorHasNoPayRangeMaximum As Boolean = False
+                Dim hasLDPayRangeMinimum As Boolean = False
+                Dim hasLDPayRangeMaximum As Boolean = False
                 Dim payEmptyOrZero As Boolean = False
                 Dim payNonNumeric As Boolean = False
                 Dim dailyRate As Boolean = False
                 Dim parsedValue As Double = 0.0
                 Dim salaryYes As Integer = 0
-                Dim hrsPerWeekZero As Integer = 0
+                Dim postsWithHours As Integer = 0
                 Dim hrsPerWeekNonNumeric As Integer = 0
                 Dim FTE As Double = 0.0
                 Dim WeeksPerYear As Double = 0.0
@@ -92,13 +92,13 @@ Partial Public Class SWFCErrorReport
                 Dim refDate As Date = New Date
                 Helper.SetRefDate(refDate)
 
-                Dim contract_seq_id_sql As String = GetID("seq_id", "pnlemphst", currentEmpID, WCEstartDateSQL)
+                Dim contract_seq_id As String = GetID("seq_id", "pnlemphst", currentEmpID, WCEstartDateSQL)
 
                 ' Ensures GetStatusId always receives a string. Only the R and A statuses enable
                 ' the pay-total checks below.
-                contract_seq_id_sql = If(contract_seq_id_sql Is Nothing, "", contract_seq_id_sql)
+                contract_seq_id = If(contract_seq_id Is Nothing, "", contract_seq_id)
 
-                Dim contract_status_id As String = GetStatusId(contract_seq_id_sql)
+                Dim contract_status_id As String = GetStatusId(contract_seq_id)
 
                 ' If the RB is not applicable the SWCF will be earlier - this would be an old band
                 If Date.TryParse(nullCheck(contractElement.SelectSingleNode("ContractEnd")), New Date) AndAlso
@@ -187,17 +187,17 @@ Partial Public Class SWFCErrorReport
                         errorRaised = True
                         salaryYes += 1
                     End If
-                    ' Despite their names, errorHasNoPayRangeMinimum and errorHasNoPayRangeMaximum
-                    ' become True only when PayRange is "LD" and the value is present. Rules 4523Q
+                    ' hasLDPayRangeMinimum and hasLDPayRangeMaximum become True only when
+                    ' PayRange is "LD" and the value is present. Rules 4523Q
                     ' and 4524Q below fire while they stay False, so a PayRange other than "LD"
                     ' always leaves them False.
                     If nullCheck(PostDetail.SelectSingleNode("Payments/PayRange")) <> "" Then
                         If nullCheck(PostDetail.SelectSingleNode("Payments/PayRange")) = "LD" Then
                             If nullCheck(PostDetail.SelectSingleNode("Payments/PayRangeMinimum")) <> "" Then
-                                errorHasNoPayRangeMinimum = True
+                                hasLDPayRangeMinimum = True
                             End If
                             If nullCheck(PostDetail.SelectSingleNode("Payments/PayRangeMaximum")) <> "" Then
-                                errorHasNoPayRangeMaximum = True
+                                hasLDPayRangeMaximum = True
                             End If
                         End If
                     End If
@@ -263,14 +263,14 @@ Partial Public Class SWFCErrorReport
 
                     End If
 
-                    ' hrsPerWeekZero counts the PostLevelDetails whose HoursPerWeek is non-empty
+                    ' postsWithHours counts the PostLevelDetails whose HoursPerWeek is non-empty
                     ' and not "0", so it counts posts that have hours. Rule 4740 fires when none
                     ' has hours, including a contract with no PostLevelDetails, and rule 4735
                     ' fires when more than one has. A non-empty value that is not numeric throws
                     ' at the CDbl below and ends this employee's checks in the Catch.
                     If nullCheck(PostDetail.SelectSingleNode("Hours/HoursPerWeek")) <> "" Then
                         If nullCheck(PostDetail.SelectSingleNode("Hours/HoursPerWeek")) <> "0" Then
-                            hrsPerWeekZero += 1
+                            postsWithHours += 1
                         End If
                         totalHours += CDbl(nullCheck(PostDetail.SelectSingleNode("Hours/HoursPerWeek")))
                     End If
@@ -374,7 +374,7 @@ Partial Public Class SWFCErrorReport
                        (nullCheck(contractElement.SelectSingleNode("ContractEnd")) = "" Or
                         (CDate(nullCheck(contractElement.SelectSingleNode("ContractEnd"))) >= ReferenceDate)) And
                         nullCheck(contractElement.SelectSingleNode("DailyRate")) <> "Y" And
-                        errorHasNoPayRangeMinimum = False Then
+                        hasLDPayRangeMinimum = False Then
                         PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpID, .SeqID = GetID("seq_id", "pnlemphst", currentEmpID, WCEstartDateSQL), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), .Rule = "4523Q", .SWFCitem = "PayRangeMinimum", .UpdateForm = ".frmMPNL010.A"})
                         PaymentErrorID += 1
                     End If
@@ -384,7 +384,7 @@ Partial Public Class SWFCErrorReport
                        (nullCheck(contractElement.SelectSingleNode("ContractEnd")) = "" Or
                         (CDate(nullCheck(contractElement.SelectSingleNode("ContractEnd"))) >= ReferenceDate)) And
                         nullCheck(contractElement.SelectSingleNode("DailyRate")) <> "Y" And
-                        errorHasNoPayRangeMaximum = False Then
+                        hasLDPayRangeMaximum = False Then
                         PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpID, .SeqID = GetID("seq_id", "pnlemphst", currentEmpID, WCEstartDateSQL), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), .Rule = "4524Q", .SWFCitem = "PayRangeMaximum", .UpdateForm = ".frmMPNL010.A"})
                         PaymentErrorID += 1
                     End If
@@ -419,12 +419,12 @@ Partial Public Class SWFCErrorReport
                     HoursErrorID += 1
                 End If
 
-                If hrsPerWeekZero > 1 Then
+                If postsWithHours > 1 Then
                     PaymentsDetails.Add("HOUR" & HoursErrorID, New SWFCIssues With {.EmpID = currentEmpID, .SeqID = GetID("seq_id", "pnlemphst", currentEmpID, WCEstartDateSQL), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), .Rule = "4735", .SWFCitem = "HoursPerWeek", .UpdateForm = ".frmMPNL010.A"})
                     HoursErrorID += 1
                 End If
 
-                If hrsPerWeekZero = 0 Then
+                If postsWithHours = 0 Then
                     PaymentsDetails.Add("HOUR" & HoursErrorID, New SWFCIssues With {.EmpID = currentEmpID, .SeqID = GetID("seq_id", "pnlemphst", currentEmpID, WCEstartDateSQL), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), .Rule = "4740", .SWFCitem = "HoursPerWeek", .UpdateForm = ".frmMPNL010.A"})
                     HoursErrorID += 1
                 End If
