@@ -119,16 +119,16 @@ Partial Public Class XMLCreator
 
         End Sub
 
-        Public Function GetNode(node As String, Optional eid As String = Nothing) As XmlElement
+        Public Function GetNode(node As String, Optional index As String = Nothing) As XmlElement
 
             Dim nodes As XmlNodeList = Report.GetElementsByTagName(node)
-            If eid IsNot Nothing Then
+            If index IsNot Nothing Then
                 For Each e As XmlElement In nodes
-                    If e.GetAttribute("ID") = eid Then Return e
+                    If e.GetAttribute("ID") = index Then Return e
                 Next
             End If
 
-            ' If eid is given but no element has that ID, this still returns the first element
+            ' If index is given but no element has that ID, this still returns the first element
             ' with the tag. If there is no element with that tag, it returns Nothing.
             Return CType(nodes(0), XmlElement)
 

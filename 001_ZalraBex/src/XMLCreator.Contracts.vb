@@ -163,12 +163,12 @@ Partial Public Class XMLCreator
                                     ' Falls back to the job's soc_id. If the job query returns
                                     ' several rows, the last one wins. If it returns none, Post
                                     ' keeps its current value.
-                                    Dim SOC_ID As String = ""
+                                    Dim socSQL As String = ""
                                     Dim rsPNLJOB As New ADODB.Recordset
                                     If Not IsDBNull(rsPayUpdates.Fields("job_id").Value) Then
-                                        SOC_ID = String.Format("select * from PNLJOB where PNLJOB.variation_id='{0}' and PNLJOB.code_id='{1}'", RTrim(HRGlobalVariables.VARIATION_ID).Replace("'", "''"), rsPayUpdates.Fields("job_id").Value.ToString().Replace("'", "''"))
+                                        socSQL = String.Format("select * from PNLJOB where PNLJOB.variation_id='{0}' and PNLJOB.code_id='{1}'", RTrim(HRGlobalVariables.VARIATION_ID).Replace("'", "''"), rsPayUpdates.Fields("job_id").Value.ToString().Replace("'", "''"))
                                     End If
-                                    If HRDataFunctions.gfncEnquiryRecordSet(SOC_ID, rsPNLJOB, "") Then
+                                    If HRDataFunctions.gfncEnquiryRecordSet(socSQL, rsPNLJOB, "") Then
                                         Do While Not rsPNLJOB.EOF
                                             If Not IsDBNull(rsPNLJOB.Fields("soc_id").Value) Then
                                                 CopyCO.GetElementsByTagName("Post")(0).InnerXml = fncTrim(RemoveIllegalXMLCharacters(rsPNLJOB.Fields("soc_id").Value.ToString))

@@ -278,21 +278,21 @@ Partial Public Class XMLCreator
             memStream = New MemoryStream()
             reportObj.Report.Save(memStream)
 
-            Dim localPath As String = ""
+            Dim attachmentName As String = ""
 
             If location.Length < 1 Then
-                localPath = String.Format("{0:MMddyy - HHmmss}", DateTime.Now)
+                attachmentName = String.Format("{0:MMddyy - HHmmss}", DateTime.Now)
             Else
 
                 ' When a location is given, its output name goes in front of the timestamp in the
                 ' attachment name.
-                localPath = Helper.GetLocationForOutput(location) & " " & String.Format("{0:MMddyy - HHmmss}", DateTime.Now)
+                attachmentName = Helper.GetLocationForOutput(location) & " " & String.Format("{0:MMddyy - HHmmss}", DateTime.Now)
             End If
 
             ' Base64 lets the saved XML sit inside the data element without any escaping.
             fileString = System.Convert.ToBase64String(memStream.ToArray())
 
-            strXML = String.Format("<items><item><name>{0} School Workforce Census.xml</name><description></description><type>XML</type>", localPath) & "<data>" & fileString & "</data><SOURCE_ID>WA</SOURCE_ID><STATUS_ID>ALL</STATUS_ID></item></items>"
+            strXML = String.Format("<items><item><name>{0} School Workforce Census.xml</name><description></description><type>XML</type>", attachmentName) & "<data>" & fileString & "</data><SOURCE_ID>WA</SOURCE_ID><STATUS_ID>ALL</STATUS_ID></item></items>"
 
             Dim xmlRequest As New JSLibrary.DrarovikXML(JSLibrary.GlobalEnvironment.mobjEnvironment)
 

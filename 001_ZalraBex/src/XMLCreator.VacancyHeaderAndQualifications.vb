@@ -54,10 +54,10 @@ Partial Public Class XMLCreator : Implements IDisposable
                 ' and so on. Column1 is the first field of each line, and it is matched against
                 ' the condition built from ELocation.
                 Dim currentLocFilter As String = String.Format("Column1 {0}", Helper.LocationIn(ELocation))
-                Dim foundEmpRows As DataRow() = dt.Select(currentLocFilter)
-                If foundEmpRows.Length > 0 Then
+                Dim foundVacancyRows As DataRow() = dt.Select(currentLocFilter)
+                If foundVacancyRows.Length > 0 Then
                     '** add the Vacancy data from filter
-                    For Each foundRow As DataRow In foundEmpRows
+                    For Each foundRow As DataRow In foundVacancyRows
                         'Pick the elements you need from the filtered data and add them to the XML
                         If Not IsDBNull(foundRow(1)) Then
                             CopyVA.GetElementsByTagName("VacancyPost")(0).InnerText = fncTrim(foundRow(1))

@@ -110,11 +110,11 @@ Partial Public Class XMLCreator
         ' These are employees at the chosen locations whose flag is F or N, and who have no leave
         ' date or left on or after one year before the reference date.
         Dim DateleftSTR As String = "select m.emp_id, forename, surname From pnlempmst m INNER Join PNLEMPMSTX x ON m.emp_id = x.emp_id Where m.variation_id = '{0}' And m.loc_id {1} And (date_left = '' or date_left is null or date_left >= '{2}') And (SUBMIT_SIR_RETURN = 'F' or SUBMIT_SIR_RETURN = 'N')"
-        Dim dateleftVar As String = JSLibrary.HRGlobalVariables.VARIATION_ID
+        Dim variationId As String = JSLibrary.HRGlobalVariables.VARIATION_ID
         Dim LocationIN As String = Helper.LocationIn(location)
         ' The reference date less one year, in yyyy-MM-dd form for the SQL comparison.
         Dim Nexttocensus As String = RefDate.AddYears(-1).ToString("yyyy-MM-dd")
-        Dim dateleftstr2 As String = String.Format(DateleftSTR, dateleftVar, LocationIN, Nexttocensus)
+        Dim dateleftstr2 As String = String.Format(DateleftSTR, variationId, LocationIN, Nexttocensus)
         gsubAddSelection("PNLEMPMST", USER_ID, dateleftstr2)
 
         If gfncEnquiryRecordSet(dateleftstr2, RSLeavers) Then

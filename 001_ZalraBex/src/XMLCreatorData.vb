@@ -24,7 +24,7 @@ Partial Public Class XMLCreator
             Dim dblXMLValue, dblInitialXMLValue As Double : dblXMLValue = Nothing : dblInitialXMLValue = Nothing
 
             Dim blnValidPayment As Boolean = False
-            Dim dtePayYearStart As Date : dtePayYearStart = Nothing
+            Dim dtePayYearEnd As Date : dtePayYearEnd = Nothing
             Dim strPAYPeriodID As String = Nothing
             Dim strPAYEndPeriodID As String = Nothing
             Dim dtePoPeriodStartDate As Date : dtePoPeriodStartDate = Nothing
@@ -67,11 +67,11 @@ Partial Public Class XMLCreator
 
             'get assumed start and end dates for payments (regular)
             PayYearStartDate = RefDate.AddYears(-1)
-            ' Despite its name, this is the end of the window, the reference date itself. The
-            ' window start is PayYearStartDate, one year earlier.
-            dtePayYearStart = RefDate
+            ' The end of the window is the reference date itself. The window start is
+            ' PayYearStartDate, one year earlier.
+            dtePayYearEnd = RefDate
             strPAYPeriodID = HRPAYFunctions.gfncGetPeriodFromDate(strTemplateId, CStr(PayYearStartDate))
-            strPAYEndPeriodID = HRPAYFunctions.gfncGetPeriodFromDate(strTemplateId, CStr(dtePayYearStart))
+            strPAYEndPeriodID = HRPAYFunctions.gfncGetPeriodFromDate(strTemplateId, CStr(dtePayYearEnd))
 
             'This code added following fault JS2608.  If a week 1 install, the 
             ' end period comes back null.  If there is no end period then we have
@@ -201,7 +201,7 @@ Partial Public Class XMLCreator
 
                             If IsDate(rsPayments.Fields("START_DATE").Value) Then
                                 ' A start date equal to the reference date is kept.
-                                If CDate(rsPayments.Fields("START_DATE").Value) > dtePayYearStart Then
+                                If CDate(rsPayments.Fields("START_DATE").Value) > dtePayYearEnd Then
                                     blnValidPayment = False
                                 Else
                                     dteXMLStartDate = CDate(rsPayments.Fields("START_DATE").Value)
