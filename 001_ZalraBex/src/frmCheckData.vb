@@ -15,7 +15,7 @@ Public Class frmCheckData
     Inherits JSLibrary.frmDrarovikMaint
 
     Private drarovikDLL As System.Reflection.Assembly
-    Private test As New JSDesktopV2.DrarovikEnvironment
+    Private desktopEnvironment As New JSDesktopV2.DrarovikEnvironment
 
     Private Loading As New JSLibrary.LoadingProgress
     Private SWFCErrRep As New SWFCErrorReport
@@ -406,7 +406,7 @@ Public Class frmCheckData
 
             thisform = drarovikDLL.CreateInstance("JSLibrary.frmGeneric")
             gsubSetFormIcon(thisform)
-            thisform.GetArguments(test.ModuleList, "PNLABSENT", "", "frmMPNL037")
+            thisform.GetArguments(desktopEnvironment.ModuleList, "PNLABSENT", "", "frmMPNL037")
             thisform.Visible = False
             ' ShowDialog blocks until the maintenance form closes, so the grids are rebuilt only
             ' after the edit.
@@ -572,8 +572,8 @@ Public Class frmCheckData
             If form.Contains("PAYEMPINP") Then
                 Dim pskey As String = options("primaryKey").ToString
                 Dim params() As String = {"A", pskey}
-                Dim msgform As New DrarovikEnvironment
-                msgform.Forms.LaunchVB6Form("frmMPAY017", params)
+                Dim environment As New DrarovikEnvironment
+                environment.Forms.LaunchVB6Form("frmMPAY017", params)
 
                 Exit Sub
             End If
@@ -619,26 +619,26 @@ Public Class frmCheckData
         Try
             Dim options As New Dictionary(Of String, String)
             Dim list As ListView = DirectCast(sender, ListView)
-            Dim thisform As String = Nothing
+            Dim tagType As String = Nothing
             ' With no selected row, SelectedItems(0) throws and the catch reports it.
             Dim thisempid As String = GetThisEmpID(list.SelectedItems(0).Text)
-            Dim formlocktype As String = GetFormName(list.SelectedItems(0).Text)
+            Dim formName As String = GetFormName(list.SelectedItems(0).Text)
             ' In VB, "= Nothing" is also True for an empty string, so an issue with a blank
             ' UpdateForm opens nothing.
-            If formlocktype = Nothing Then
+            If formName = Nothing Then
                 Exit Sub
             End If
 
             ' Staff issues get no options, so they go through ExternalFormLaunch with employee
             ' locking.
             If list.SelectedItems(0).Text.Contains("STAFF") Then
-                thisform = "HR"
+                tagType = "HR"
             Else
                 options = GetOptions(list.SelectedItems(0).Text)
-                thisform = "EntSeq"
+                tagType = "EntSeq"
             End If
 
-            LaunchForm(formlocktype, thisform, thisempid, options)
+            LaunchForm(formName, tagType, thisempid, options)
 
         Catch ex As Exception
             MsgBox("Alllists click - " & vbNewLine & ex.ToString)

@@ -474,9 +474,9 @@ Public Class frmSelectQuery
     ''' is capitalised. An empty field has no sb(0).
     ''' </summary>
     Private Function CreateTitleFromField(ByVal field As String) As String
-        Dim charArr As String = field.ToLower.Replace("_", " ")
+        Dim titleText As String = field.ToLower.Replace("_", " ")
 
-        Dim sb As New Text.StringBuilder(charArr)
+        Dim sb As New Text.StringBuilder(titleText)
         sb(0) = Char.ToUpper(sb(0))
         For i As Integer = 1 To sb.Length - 1
             If Char.IsWhiteSpace(sb(i - 1)) Then

@@ -176,12 +176,12 @@ Public Class frmSubmitWFC
     Private Sub ClearingTheFields()
         Dim strSearchText As String = "UK"
         Dim strSearchCategory As String = "ADM"
-        Dim strSearchYear As String = "SWFCQUERY"
-        Dim strSearchLocation As String = ""
+        Dim strParamID As String = "SWFCQUERY"
+        Dim strDefault As String = ""
         Dim ParameterItem As String = ""
 
 
-        ParameterItem = JSLibrary.HRDataFunctions.gGetParameter(strSearchText, strSearchCategory, strSearchYear, strSearchLocation, "")
+        ParameterItem = JSLibrary.HRDataFunctions.gGetParameter(strSearchText, strSearchCategory, strParamID, strDefault, "")
         If ParameterItem <> String.Empty Then
             lblQualQuery.Text = ""
             JSLibrary.HRDataFunctions.gSetParameter("UK", "ADM", "SWFCQUERY", "")
@@ -190,11 +190,11 @@ Public Class frmSubmitWFC
 
         Dim strSearchText2 As String = "UK"
         Dim strSearchCategory2 As String = "ADM"
-        Dim strSearchYear2 As String = "SWFCVACPATH"
-        Dim strSearchLocation2 As String = ""
+        Dim strParamID2 As String = "SWFCVACPATH"
+        Dim strDefault2 As String = ""
         Dim ParameterItem2 As String = ""
 
-        ParameterItem2 = JSLibrary.HRDataFunctions.gGetParameter(strSearchText2, strSearchCategory2, strSearchYear2, strSearchLocation2, "")
+        ParameterItem2 = JSLibrary.HRDataFunctions.gGetParameter(strSearchText2, strSearchCategory2, strParamID2, strDefault2, "")
         If ParameterItem2 <> String.Empty Then
             JSLibrary.HRDataFunctions.gSetParameter("UK", "ADM", "SWFCVACPATH", "")
         End If
@@ -202,11 +202,11 @@ Public Class frmSubmitWFC
 
         Dim strSearchText3 As String = "UK"
         Dim strSearchCategory3 As String = "ADM"
-        Dim strSearchYear3 As String = "SWFCAGPATH"
-        Dim strSearchLocation3 As String = ""
+        Dim strParamID3 As String = "SWFCAGPATH"
+        Dim strDefault3 As String = ""
         Dim ParameterItem3 As String = ""
 
-        ParameterItem3 = JSLibrary.HRDataFunctions.gGetParameter(strSearchText3, strSearchCategory3, strSearchYear3, strSearchLocation3, "")
+        ParameterItem3 = JSLibrary.HRDataFunctions.gGetParameter(strSearchText3, strSearchCategory3, strParamID3, strDefault3, "")
         If ParameterItem3 <> String.Empty Then
             JSLibrary.HRDataFunctions.gSetParameter("UK", "ADM", "SWFCAGPATH", "")
         End If
@@ -292,16 +292,16 @@ Public Class frmSubmitWFC
         '''Load Qualifying Query'''
         Dim strSearchText As String = "UK"
         Dim strSearchCategory As String = "ADM"
-        Dim strSearchYear As String = "SWFCQUERY"
-        Dim strSearchLocation As String = ""
+        Dim strParamID As String = "SWFCQUERY"
+        Dim strDefault As String = ""
         Dim ParameterItem As String = ""
 
-        ParameterItem = JSLibrary.HRDataFunctions.gGetParameter(strSearchText, strSearchCategory, strSearchYear, strSearchLocation, "")
+        ParameterItem = JSLibrary.HRDataFunctions.gGetParameter(strSearchText, strSearchCategory, strParamID, strDefault, "")
         If ParameterItem = String.Empty Then
             lblQualQuery.Text = ""
         Else
             ' Tag holds the query code passed to GetReturnDoc; Text only shows its description.
-            lblQualQuery.Tag = JSLibrary.HRDataFunctions.gGetParameter(strSearchText, strSearchCategory, strSearchYear, strSearchLocation, "")
+            lblQualQuery.Tag = JSLibrary.HRDataFunctions.gGetParameter(strSearchText, strSearchCategory, strParamID, strDefault, "")
             ' Apostrophes are doubled so the code can sit inside the quoted SQL literal.
             Dim sql = String.Format("select description from ADMGRIDH where code_id = '{0}'", Replace(CStr(lblQualQuery.Tag), "'", "''"))
             lblQualQuery.Text = JSLibrary.HRDataFunctions.gfncGetDataItemFromSQL(sql, "", "")
@@ -310,23 +310,23 @@ Public Class frmSubmitWFC
         '''Load Vacancy CSV path'''
         Dim strSearchText2 As String = "UK"
         Dim strSearchCategory2 As String = "ADM"
-        Dim strSearchYear2 As String = "SWFCVACPATH"
-        Dim strSearchLocation2 As String = ""
+        Dim strParamID2 As String = "SWFCVACPATH"
+        Dim strDefault2 As String = ""
         Dim ParameterItem2 As String = ""
 
-        ParameterItem2 = JSLibrary.HRDataFunctions.gGetParameter(strSearchText2, strSearchCategory2, strSearchYear2, strSearchLocation2, "")
+        ParameterItem2 = JSLibrary.HRDataFunctions.gGetParameter(strSearchText2, strSearchCategory2, strParamID2, strDefault2, "")
         If ParameterItem2 = String.Empty Then
             Me.txtVacPath.Text = ""
             Me.lblVacWarn.Text = ""
         Else
-            Me.txtVacPath.Text = JSLibrary.HRDataFunctions.gGetParameter(strSearchText2, strSearchCategory2, strSearchYear2, strSearchLocation2, "")
+            Me.txtVacPath.Text = JSLibrary.HRDataFunctions.gGetParameter(strSearchText2, strSearchCategory2, strParamID2, strDefault2, "")
             Dim fileDate As String = ""
             Try
                 ' The time is cut to a short date string and converted back, so the age is counted
                 ' from midnight. A file last modified 61 days ago shows the warning. A path that
                 ' does not exist returns a very old default time rather than throwing, so it also
                 ' shows the warning.
-                fileDate = IO.File.GetLastWriteTime(JSLibrary.HRDataFunctions.gGetParameter(strSearchText2, strSearchCategory2, strSearchYear2, strSearchLocation2, "")).ToShortDateString
+                fileDate = IO.File.GetLastWriteTime(JSLibrary.HRDataFunctions.gGetParameter(strSearchText2, strSearchCategory2, strParamID2, strDefault2, "")).ToShortDateString
                 If DateTime.Now.Subtract(fileDate).Days > 60 Then
                     lblVacWarn.Text = $"Warning: The file was last modified on {fileDate}"
                 Else
@@ -343,22 +343,22 @@ Public Class frmSubmitWFC
         '''Load Agent CSV path'''
         Dim strSearchText3 As String = "UK"
         Dim strSearchCategory3 As String = "ADM"
-        Dim strSearchYear3 As String = "SWFCAGPATH"
-        Dim strSearchLocation3 As String = ""
+        Dim strParamID3 As String = "SWFCAGPATH"
+        Dim strDefault3 As String = ""
         Dim ParameterItem3 As String = ""
 
-        ParameterItem3 = JSLibrary.HRDataFunctions.gGetParameter(strSearchText3, strSearchCategory3, strSearchYear3, strSearchLocation3, "")
+        ParameterItem3 = JSLibrary.HRDataFunctions.gGetParameter(strSearchText3, strSearchCategory3, strParamID3, strDefault3, "")
 
         If ParameterItem3 = String.Empty Then
             Me.TxtAgencyPath.Text = ""
             Me.lblAgWarn.Text = ""
         Else
-            Me.TxtAgencyPath.Text = JSLibrary.HRDataFunctions.gGetParameter(strSearchText3, strSearchCategory3, strSearchYear3, strSearchLocation3, "")
-            Dim filedata As String = ""
+            Me.TxtAgencyPath.Text = JSLibrary.HRDataFunctions.gGetParameter(strSearchText3, strSearchCategory3, strParamID3, strDefault3, "")
+            Dim fileDate As String = ""
             Try
-                filedata = IO.File.GetLastWriteTime(JSLibrary.HRDataFunctions.gGetParameter(strSearchText3, strSearchCategory3, strSearchYear3, strSearchLocation3, "")).ToShortDateString
-                If DateTime.Now.Subtract(filedata).Days > 60 Then
-                    lblAgWarn.Text = $"Warning: The file was last modified on {filedata}"
+                fileDate = IO.File.GetLastWriteTime(JSLibrary.HRDataFunctions.gGetParameter(strSearchText3, strSearchCategory3, strParamID3, strDefault3, "")).ToShortDateString
+                If DateTime.Now.Subtract(fileDate).Days > 60 Then
+                    lblAgWarn.Text = $"Warning: The file was last modified on {fileDate}"
                 Else
                     Me.lblAgWarn.Text = ""
                 End If
@@ -539,9 +539,9 @@ Public Class frmSubmitWFC
         blUpdatingRowSelection = True
 
         If ListView1.SelectedItems.Count > 0 Then
-            Dim a = Not ListView1.Items(ListView1.SelectedItems.Item(0).Index).Checked
-            If blInclCheck Then ListView1.Items(ListView1.SelectedItems.Item(0).Index).Checked = a
-            ListView1.Items(ListView1.SelectedItems.Item(0).Index).Selected = a And blInclCheck
+            Dim newChecked = Not ListView1.Items(ListView1.SelectedItems.Item(0).Index).Checked
+            If blInclCheck Then ListView1.Items(ListView1.SelectedItems.Item(0).Index).Checked = newChecked
+            ListView1.Items(ListView1.SelectedItems.Item(0).Index).Selected = newChecked And blInclCheck
         Else
             SetLocationRowsHighlightToMatchCheck()
         End If
