@@ -194,14 +194,12 @@ Partial Public Class SWFCErrorReport
 
 
     Private Function GetCurrentEmpID(ByVal staff As XmlElement) As String
-        Dim id As String = nullCheck(staff.SelectSingleNode("empid"))
-        Return id
+        Return nullCheck(staff.SelectSingleNode("empid"))
     End Function
 
     Private Function GetEmployeeLocation(ByVal empId As String) As String
         Dim sql As String = String.Format("SELECT loc_id FROM pnlempmst WHERE emp_id = '{0}' AND variation_id = '{1}'", Replace(empId, "'", "''"), VARIATION_ID)
-        Dim location As String = gfncGetDataItemFromSQL(sql, "", "")
-        Return location
+        Return gfncGetDataItemFromSQL(sql, "", "")
     End Function
 
     ''' <summary>

@@ -8,10 +8,9 @@ Partial Public Class XMLCreator : Implements IDisposable
     '*** process Vacancy file ***
     Public Sub VacancyUpdates(ByRef doc As XmlDocument, ByRef CopyVA As XmlElement, ByVal vacFile As String)
         Dim objStreamReader As StreamReader
-        Dim vacFilename As String = vacFile
 
         Try
-            objStreamReader = New StreamReader(vacFilename)
+            objStreamReader = New StreamReader(vacFile)
         Catch ex As Exception
             ' A missing or unreadable file adds no vacancies and shows no message.
             Return

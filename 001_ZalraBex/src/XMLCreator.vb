@@ -420,12 +420,11 @@ Partial Public Class XMLCreator
     End Sub
 
     Sub AgencyUpdates(ByRef doc As Xml.XmlDocument, ByRef CopyAG As XmlElement, agencyFile As String)
-        Dim AgencyFilePath As String = agencyFile
         Dim sr As StreamReader
 
         Try
             ' An unreadable file is reported and the return gets no agency data.
-            sr = New StreamReader(AgencyFilePath)
+            sr = New StreamReader(agencyFile)
         Catch ex As Exception
             JSMessage.CallHandler.JSMsg(ErrorCode.ErrorCodes.SIR_ErrorReadingFile, "There was an issue retrieving the Agency data.  Please check the file and try again", "Error in Agency data", "Error in Agency data", Nothing, Nothing)
             Exit Sub

@@ -374,11 +374,8 @@ Public Class frmSubmitWFC
     ''' for that location.
     ''' </summary>
     Private Function GetReturnDoc(template As XmlDocument, vacPath As String, agPath As String, location As String, query As String) As XmlDocument
-        Dim retXmlDoc As New XmlDocument
         Dim xmlData = New XMLCreator
-        retXmlDoc = xmlData.Load(template, vacPath, agPath, location, query, False, False)
-
-        Return retXmlDoc
+        Return xmlData.Load(template, vacPath, agPath, location, query, False, False)
 
     End Function
 
