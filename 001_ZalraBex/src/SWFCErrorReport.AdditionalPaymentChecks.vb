@@ -70,14 +70,14 @@ Partial Public Class SWFCErrorReport
                 If nullCheck(innerNode.SelectSingleNode("PaymentType")) = "" And nullCheck(innerNode.SelectSingleNode("PaymentAmount")) <> "" Then
                     ' Keys are "PAY" plus PaymentErrorID, which is incremented after every add so
                     ' the next key differs.
-                    PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, ""), .Forename = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), String), .Surname = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), String), .Rule = "4810", .SWFCitem = "PaymentType", .UpdateForm = UpdateForm})
+                    PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, ""), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), .Rule = "4810", .SWFCitem = "PaymentType", .UpdateForm = UpdateForm})
                     PaymentErrorID += 1
                 End If
                 ' When parsing fails, TryParse leaves money at zero, which the two-decimal check
                 ' below passes, so the amount is reported once.
                 If Not Decimal.TryParse(CType(nullCheck(innerNode.SelectSingleNode("PaymentAmount")), String), money) Then
                     ' This filter picks payment rows with more than two decimal places.
-                    PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "FLOOR(DEF_VALUE * 100)!= DEF_VALUE * 100"), .Forename = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), String), .Surname = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), String), .Rule = "4820", .SWFCitem = "PaymentAmount", .UpdateForm = UpdateForm})
+                    PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "FLOOR(DEF_VALUE * 100)!= DEF_VALUE * 100"), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), .Rule = "4820", .SWFCitem = "PaymentAmount", .UpdateForm = UpdateForm})
                     PaymentErrorID += 1
                 End If
                 ' Decimal keeps the scale of the parsed text, so "12", "12.5" and "12.50" pass,
@@ -86,7 +86,7 @@ Partial Public Class SWFCErrorReport
                 Dim stringpence As String = money.ToString
                 Dim pplace As Integer = stringpence.IndexOf(".")
                 If pplace >= 0 AndAlso stringpence.Substring(pplace + 1).Length > 2 Then
-                    PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "FLOOR(DEF_VALUE * 100)!= DEF_VALUE * 100"), .Forename = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), String), .Surname = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), String), .Rule = "4820", .SWFCitem = "PaymentAmount", .UpdateForm = UpdateForm})
+                    PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "FLOOR(DEF_VALUE * 100)!= DEF_VALUE * 100"), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), .Rule = "4820", .SWFCitem = "PaymentAmount", .UpdateForm = UpdateForm})
                     PaymentErrorID += 1
                 End If
 
@@ -94,7 +94,7 @@ Partial Public Class SWFCErrorReport
                 ' Zero is recognised only as the exact text "0.00"; an empty amount is also
                 ' reported here.
                 If nullCheck(innerNode.SelectSingleNode("PaymentType")) <> "" And (nullCheck(innerNode.SelectSingleNode("PaymentAmount")) = "" Or nullCheck(innerNode.SelectSingleNode("PaymentAmount")) = "0.00") Then
-                    PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "DEF_VALUE=0"), .Forename = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), String), .Surname = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), String), .Rule = "4830", .SWFCitem = "PaymentAmount", .UpdateForm = UpdateForm})
+                    PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "DEF_VALUE=0"), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), .Rule = "4830", .SWFCitem = "PaymentAmount", .UpdateForm = UpdateForm})
                     PaymentErrorID += 1
                 End If
 
@@ -106,28 +106,28 @@ Partial Public Class SWFCErrorReport
                 If amount > 21000 Then
                     ' The amount is put into the filter so the row with that exact value can be
                     ' found.
-                    PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "DEF_VALUE=" & amount), .Forename = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), String), .Surname = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), String), .Rule = "4825Q", .SWFCitem = "PaymentAmount", .UpdateForm = UpdateForm})
+                    PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "DEF_VALUE=" & amount), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), .Rule = "4825Q", .SWFCitem = "PaymentAmount", .UpdateForm = UpdateForm})
                     PaymentErrorID += 1
                 End If
 
                 ' TL3 payments must carry both a start and an end date.
                 If nullCheck(innerNode.SelectSingleNode("PaymentType")) = "TL3" And (nullCheck(innerNode.SelectSingleNode("PayStartDate")) = "" Or nullCheck(innerNode.SelectSingleNode("PayEndDate")) = "") Then
 
-                    PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "(START_DATE IS NULL OR END_DATE IS NULL) AND PAYROLL_ID IN (select CODE_ID from PAYPAYDED where SWC_ID='TL3')"), .Forename = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), String), .Surname = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), String), .Rule = "4833", .SWFCitem = "PaymentType", .UpdateForm = UpdateForm})
+                    PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "(START_DATE IS NULL OR END_DATE IS NULL) AND PAYROLL_ID IN (select CODE_ID from PAYPAYDED where SWC_ID='TL3')"), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), .Rule = "4833", .SWFCitem = "PaymentType", .UpdateForm = UpdateForm})
                     PaymentErrorID += 1
                 End If
-                Dim startdatestring As String = CType(nullCheck(innerNode.SelectSingleNode("PayStartDate")), String)
+                Dim startdatestring As String = nullCheck(innerNode.SelectSingleNode("PayStartDate"))
                 Dim startdate As Date = New Date()
                 ' Date checks run only when the start date parses. Ordering is compared only when
                 ' the end date also parses.
                 If Date.TryParse(startdatestring, startdate) Then
-                    Dim enddatestring As String = CType(nullCheck(innerNode.SelectSingleNode("PayEndDate")), String)
+                    Dim enddatestring As String = nullCheck(innerNode.SelectSingleNode("PayEndDate"))
                     Dim enddate As Date = New Date()
 
                     If Date.TryParse(enddatestring, enddate) Then
                         If nullCheck(innerNode.SelectSingleNode("PayEndDate")) <> "" And CType(nullCheck(innerNode.SelectSingleNode("PayEndDate")), Date) < CType(nullCheck(innerNode.SelectSingleNode("PayStartDate")), Date) Then
 
-                            PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "NULLIF([START_DATE],'') > NULLIF(END_DATE,'')"), .Forename = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), String), .Surname = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), String), .Rule = "4832", .SWFCitem = "PayEndDate", .UpdateForm = UpdateForm})
+                            PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "NULLIF([START_DATE],'') > NULLIF(END_DATE,'')"), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), .Rule = "4832", .SWFCitem = "PayEndDate", .UpdateForm = UpdateForm})
                             PaymentErrorID += 1
 
                         End If
@@ -137,7 +137,7 @@ Partial Public Class SWFCErrorReport
                     Dim lastyear As String = Format(efromdate.AddYears(-1), "yyyy")
                     If CType(nullCheck(innerNode.SelectSingleNode("PayStartDate")), Date) < CDate("31-08-" + lastyear) Then
 
-                        PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "NULLIF([START_DATE],'') < '" + lastyear + "-08-31'"), .Forename = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), String), .Surname = CType(nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), String), .Rule = "4834Q", .SWFCitem = "PayStartDate", .UpdateForm = UpdateForm})
+                        PaymentsDetails.Add("PAY" & PaymentErrorID, New SWFCIssues With {.EmpID = currentEmpId, .SeqID = GetID("seq_id", "PAYEMPINP", currentEmpId, "NULLIF([START_DATE],'') < '" + lastyear + "-08-31'"), .Forename = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("GivenNames").SelectSingleNode("GivenName").SelectSingleNode("PersonGivenName")), .Surname = nullCheck(staff.SelectSingleNode("StaffMemberName").SelectSingleNode("PersonFamilyName")), .Rule = "4834Q", .SWFCitem = "PayStartDate", .UpdateForm = UpdateForm})
                         PaymentErrorID += 1
                     End If
                 End If

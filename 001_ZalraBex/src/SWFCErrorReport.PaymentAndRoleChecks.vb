@@ -110,7 +110,7 @@ Partial Public Class SWFCErrorReport
                 ' Contains here is a substring test, so an empty ContractType matches, and so does
                 ' a fragment such as "RM". The same applies to every space- or comma-separated
                 ' list tested with Contains in this method.
-                If "PRM FXT TMP".Contains(nullCheck(contractElement.SelectSingleNode("ContractType"))) And ContractStatus.ToString <> "H" Then
+                If "PRM FXT TMP".Contains(nullCheck(contractElement.SelectSingleNode("ContractType"))) And ContractStatus <> "H" Then
                     If Double.TryParse(WTEFactor, parsedValue) Then
                         totalFTE += WTEFactor
                     End If

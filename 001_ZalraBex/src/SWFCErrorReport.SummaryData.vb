@@ -243,7 +243,7 @@ Partial Public Class SWFCErrorReport
         ' Each count is the number of report members whose Ethnicity text equals the code exactly.
         For Each ethnicityItem As KeyValuePair(Of String, String) In cSESDescriptions
 
-            If Not SummaryData.Ethnicity.ContainsKey(ethnicityItem.Key.ToString()) Then SummaryData.Ethnicity.Add(ethnicityItem.Key.ToString(), Report.SelectNodes(String.Format("Message/SchoolWorkforceMembers/SchoolWorkforceMember/StaffDetails/Ethnicity[text()='{0}']", ethnicityItem.Key.ToString())).Count.ToString())
+            If Not SummaryData.Ethnicity.ContainsKey(ethnicityItem.Key) Then SummaryData.Ethnicity.Add(ethnicityItem.Key, Report.SelectNodes(String.Format("Message/SchoolWorkforceMembers/SchoolWorkforceMember/StaffDetails/Ethnicity[text()='{0}']", ethnicityItem.Key)).Count.ToString())
 
         Next
 
@@ -267,7 +267,7 @@ Partial Public Class SWFCErrorReport
 
             ' Counts every qualification record, so one member with two records of the same code
             ' adds 2.
-            If Not SummaryData.Qualification.ContainsKey(qualificationItem.Key.ToString()) Then SummaryData.Qualification.Add(qualificationItem.Key.ToString(), Report.SelectNodes(String.Format("Message/SchoolWorkforceMembers/SchoolWorkforceMember/Qualifications/Qualification/QualificationCode[text()='{0}']", qualificationItem.Key.ToString())).Count.ToString())
+            If Not SummaryData.Qualification.ContainsKey(qualificationItem.Key) Then SummaryData.Qualification.Add(qualificationItem.Key, Report.SelectNodes(String.Format("Message/SchoolWorkforceMembers/SchoolWorkforceMember/Qualifications/Qualification/QualificationCode[text()='{0}']", qualificationItem.Key)).Count.ToString())
 
         Next
 
@@ -287,7 +287,7 @@ Partial Public Class SWFCErrorReport
 
         For Each disabilityItem As KeyValuePair(Of String, String) In cDisDescriptions
 
-            If Not SummaryData.Disability.ContainsKey(disabilityItem.Key.ToString()) Then SummaryData.Disability.Add(disabilityItem.Key.ToString(), Report.SelectNodes(String.Format("Message/SchoolWorkforceMembers/SchoolWorkforceMember/StaffDetails/Disability[text()='{0}']", disabilityItem.Key.ToString())).Count.ToString())
+            If Not SummaryData.Disability.ContainsKey(disabilityItem.Key) Then SummaryData.Disability.Add(disabilityItem.Key, Report.SelectNodes(String.Format("Message/SchoolWorkforceMembers/SchoolWorkforceMember/StaffDetails/Disability[text()='{0}']", disabilityItem.Key)).Count.ToString())
 
         Next
 
@@ -312,9 +312,9 @@ Partial Public Class SWFCErrorReport
 
         For Each currentStaffItem As KeyValuePair(Of String, String) In cCurrentStaffDescriptions
 
-            If Not supportStaff.Contains(currentStaffItem.Key.ToString()) Then
+            If Not supportStaff.Contains(currentStaffItem.Key) Then
 
-                If Not SummaryData.ConTeaStaffSCD.ContainsKey(currentStaffItem.Key.ToString()) Then SummaryData.ConTeaStaffSCD.Add(currentStaffItem.Key.ToString(), Report.SelectNodes(String.Format("Message/SchoolWorkforceMembers/SchoolWorkforceMember/ContractOrServiceGroup/ContractOrService/Post[text()='{0}']", currentStaffItem.Key.ToString())).Count.ToString())
+                If Not SummaryData.ConTeaStaffSCD.ContainsKey(currentStaffItem.Key) Then SummaryData.ConTeaStaffSCD.Add(currentStaffItem.Key, Report.SelectNodes(String.Format("Message/SchoolWorkforceMembers/SchoolWorkforceMember/ContractOrServiceGroup/ContractOrService/Post[text()='{0}']", currentStaffItem.Key)).Count.ToString())
 
             End If
 
@@ -341,9 +341,9 @@ Partial Public Class SWFCErrorReport
 
         For Each currentStaffItem As KeyValuePair(Of String, String) In cCurrentStaffDescriptions
 
-            If supportStaff.Contains(currentStaffItem.Key.ToString()) Then
+            If supportStaff.Contains(currentStaffItem.Key) Then
 
-                If Not SummaryData.ConSupStaffSCD.ContainsKey(currentStaffItem.Key.ToString()) Then SummaryData.ConSupStaffSCD.Add(currentStaffItem.Key.ToString(), Report.SelectNodes(String.Format("Message/SchoolWorkforceMembers/SchoolWorkforceMember/ContractOrServiceGroup/ContractOrService/Post[text()='{0}']", currentStaffItem.Key.ToString())).Count.ToString())
+                If Not SummaryData.ConSupStaffSCD.ContainsKey(currentStaffItem.Key) Then SummaryData.ConSupStaffSCD.Add(currentStaffItem.Key, Report.SelectNodes(String.Format("Message/SchoolWorkforceMembers/SchoolWorkforceMember/ContractOrServiceGroup/ContractOrService/Post[text()='{0}']", currentStaffItem.Key)).Count.ToString())
 
             End If
 
@@ -367,7 +367,7 @@ Partial Public Class SWFCErrorReport
             ' Empty dates are skipped because CDate would throw on them. Each database date is
             ' parsed with CDate and rewritten as year-month-day with hyphens so it can match the
             ' report text.
-            If Not SummaryData.PayReviewDates.ContainsKey(payReviewItem.Key.ToString()) AndAlso payReviewItem.Key.Length > 0 Then SummaryData.PayReviewDates.Add(payReviewItem.Key.ToString(), Report.SelectNodes(String.Format("Message/SchoolWorkforceMembers/SchoolWorkforceMember/ContractOrServiceGroup/ContractOrService/PayReviewDate[text()='{0}']", CDate(payReviewItem.Key).ToString("yyyy-MM-dd"))).Count.ToString())
+            If Not SummaryData.PayReviewDates.ContainsKey(payReviewItem.Key) AndAlso payReviewItem.Key.Length > 0 Then SummaryData.PayReviewDates.Add(payReviewItem.Key, Report.SelectNodes(String.Format("Message/SchoolWorkforceMembers/SchoolWorkforceMember/ContractOrServiceGroup/ContractOrService/PayReviewDate[text()='{0}']", CDate(payReviewItem.Key).ToString("yyyy-MM-dd"))).Count.ToString())
 
         Next
 
@@ -389,11 +389,11 @@ Partial Public Class SWFCErrorReport
 
         For Each absItem As KeyValuePair(Of String, String) In cAbsDescriptions
 
-            If Not SummaryData.Absences.ContainsKey(absItem.Key.ToString()) Then
+            If Not SummaryData.Absences.ContainsKey(absItem.Key) Then
 
                 Try
 
-                    SummaryData.Absences.Add(absItem.Key.ToString(), Report.SelectNodes(String.Format("Message/SchoolWorkforceMembers/SchoolWorkforceMember/Absences/Absence/AbsenceCategory[text()='{0}']", absItem.Key.ToString())).Count.ToString())
+                    SummaryData.Absences.Add(absItem.Key, Report.SelectNodes(String.Format("Message/SchoolWorkforceMembers/SchoolWorkforceMember/Absences/Absence/AbsenceCategory[text()='{0}']", absItem.Key)).Count.ToString())
 
                 Catch ex As Exception
 

@@ -104,7 +104,7 @@ Partial Public Class XMLCreator
                                     ' PNLABSENT row. It is written only when the absence
                                     ' carries an absent_id.
                                     If Not ABSENT_ID = "" Then
-                                        CopyAB.GetElementsByTagName("AbsenceCategory")(0).InnerXml = fncTrim(ABSENCE_CAT.ToString)
+                                        CopyAB.GetElementsByTagName("AbsenceCategory")(0).InnerXml = fncTrim(ABSENCE_CAT)
                                     Else
                                         CopyAB.GetElementsByTagName("AbsenceCategory")(0).InnerXml = ""
                                     End If

@@ -361,7 +361,7 @@ Partial Public Class XMLCreator
         If Double.TryParse(value, dblHolder) = False Then
             valid = False
         Else
-            value = Math.Round(CDbl(value.ToString()), 2).ToString()
+            value = Math.Round(CDbl(value), 2).ToString()
             If Not value.Contains(".") Then
                 value = value & ".00"
             ElseIf value.Substring(value.IndexOf(".") + 1).Length < 2 Then

@@ -284,7 +284,7 @@ Partial Public Class XMLCreator
             If strXMLSWC_ID <> "" And Not IsNothing(strXMLSWC_ID) Then
                 'now add the bit we want
 
-                CopyADDPAY.GetElementsByTagName("PaymentType")(0).InnerXml = fncTrim(RemoveIllegalXMLCharacters(strXMLSWC_ID.ToString))
+                CopyADDPAY.GetElementsByTagName("PaymentType")(0).InnerXml = fncTrim(RemoveIllegalXMLCharacters(strXMLSWC_ID))
                 CopyADDPAY.GetElementsByTagName("PaymentAmount")(0).InnerXml = FormatDoubleTo2DP(fncTrim(RemoveIllegalXMLCharacters(dblXMLValue.ToString)), True)
 
                 ' CopyADDPAY is a template that is filled in place and deep-cloned into the list.

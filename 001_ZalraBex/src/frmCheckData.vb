@@ -292,7 +292,7 @@ Public Class frmCheckData
             End With
 
             For Each kvp As KeyValuePair(Of String, GeneralChecker) In dict
-                Dim listobj As ListViewItem = lstAbsCheck.Items.Add(kvp.Key.ToString())
+                Dim listobj As ListViewItem = lstAbsCheck.Items.Add(kvp.Key)
 
                 listobj.SubItems.Add(kvp.Value.Description.ToString())
                 listobj.SubItems.Add(kvp.Value.SWCCodeID.ToString())
@@ -339,7 +339,7 @@ Public Class frmCheckData
             End With
 
             For Each kvp As KeyValuePair(Of String, String) In dict
-                Dim listobj As ListViewItem = lstNotInReport.Items.Add(kvp.Key.ToString())
+                Dim listobj As ListViewItem = lstNotInReport.Items.Add(kvp.Key)
 
                 listobj.SubItems.Add(kvp.Value.ToString())
                 listobj.Tag = ".frmMPNL014.A"
@@ -477,7 +477,7 @@ Public Class frmCheckData
 
 
             For Each kvp As KeyValuePair(Of String, SWFCIssues) In ErrorCollection
-                Dim listobj As ListViewItem = list.Items.Add(kvp.Key.ToString())
+                Dim listobj As ListViewItem = list.Items.Add(kvp.Key)
 
                 listobj.SubItems.Add(kvp.Value.EmpID.ToString())
                 listobj.SubItems.Add(kvp.Value.Forename.ToString)

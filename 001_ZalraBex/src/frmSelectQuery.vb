@@ -362,7 +362,7 @@ Public Class frmSelectQuery
                                 vOrdinal = dtSchema.Columns(strCurFld).Ordinal
                                 If htDT.ContainsKey(strCurFld) Then
 
-                                    Select Case htDT(strCurFld).ToString
+                                    Select Case htDT(strCurFld)
                                         Case "date", "dateTime"
                                             ' A value that fails to convert throws and stops the
                                             ' whole load.
