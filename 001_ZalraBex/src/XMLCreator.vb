@@ -171,7 +171,7 @@ Partial Public Class XMLCreator
         Dim OCCTopElement As XmlElement = CType(doc.GetElementsByTagName("Occasionals").Item(0).Clone, XmlElement)
 
 
-        ' Cloned before AdditionalPayments is emptied at 208, so one payment prototype survives.
+        ' Cloned before AdditionalPayments is emptied below, so one payment prototype survives.
         Dim AdPayEle As Xml.XmlElement = CType(CoSElement.GetElementsByTagName("AdditionalPayment").Item(0).Clone, XmlElement)
         doc.GetElementsByTagName("Vacancies").Item(0).RemoveAll()
         doc.GetElementsByTagName("AgencyTPsupport").Item(0).RemoveAll()
@@ -179,7 +179,7 @@ Partial Public Class XMLCreator
 
         ' then add it here if the bool is set.
         If errorRep Then
-            ' Added before Empelenew is cloned at 206, so the clone carries the empid element as
+            ' Added before Empelenew is cloned below, so the clone carries the empid element as
             ' well.
             Dim tmp1 As Xml.XmlElement = doc.CreateElement("empid")
             EmpElement.AppendChild(tmp1)
