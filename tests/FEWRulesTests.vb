@@ -71,12 +71,12 @@ Public Class FEWRulesTests
     Public Sub ResendingTheProgrammesUpdatesThemWithoutDuplicates()
         FEWData.Seed()
         Dim service = StaffData.Instance
-        Dim programmes = service.GetEmloyeeDfeProgrammes("E001")
+        Dim programmes = service.GetEmployeeDfeProgrammes("E001")
         programmes.Add(New FEWEmployeeDfeProgramme With {.map_id = JSLibrary.HRDataFunctions.SEQ_ID("", "EVENT"), .emp_id = "E001", .dfe_prog_id = "2"})
         service.UpdateEmployeeDfeProgrammes("E001", programmes)
         programmes(0).dfe_prog_id = "2"
         service.UpdateEmployeeDfeProgrammes("E001", programmes)
-        Assert.Equal({"2", "2"}, service.GetEmloyeeDfeProgrammes("E001").Select(Function(p) p.dfe_prog_id).ToArray())
+        Assert.Equal({"2", "2"}, service.GetEmployeeDfeProgrammes("E001").Select(Function(p) p.dfe_prog_id).ToArray())
     End Sub
 
 End Class

@@ -91,7 +91,7 @@ Namespace Services
             Next
         End Sub
 
-        Public Function GetEmloyeeDfeProgrammes(ByVal empId As String) As List(Of FEWEmployeeDfeProgramme)
+        Public Function GetEmployeeDfeProgrammes(ByVal empId As String) As List(Of FEWEmployeeDfeProgramme)
             Return _dfeProgrammes.GetAll(empId)
         End Function
 

@@ -558,7 +558,7 @@ Public Class frmStaffData
     End Sub
 
     Private Sub DisplayEmployeeDfeProgrammes()
-        Dim dfeProgrammes As List(Of FEWEmployeeDfeProgramme) = _StaffData.GetEmloyeeDfeProgrammes(_EmpId)
+        Dim dfeProgrammes As List(Of FEWEmployeeDfeProgramme) = _StaffData.GetEmployeeDfeProgrammes(_EmpId)
         ' The list is cleared first so reloading after a delete does not duplicate entries.
         lstDFEProgrammes.Items.Clear()
         For Each t In dfeProgrammes
