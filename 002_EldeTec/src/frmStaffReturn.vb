@@ -81,7 +81,7 @@ Public Class frmStaffReturn
         Dim headerDetails As HeaderDto = GetHeaderDetails()
         Dim fileName As String = txtReportOutputLocation.Text & "\" & StaffReturnHelper.GetFileName(collectionName, year, ukPrn, serialNumber)
 
-        Dim abc = New FEWSubmission(headerDetails, fileName)
+        Dim submission = New FEWSubmission(headerDetails, fileName)
 
         ' Same name as in the full path above, kept without the folder for display and the success
         ' message.
@@ -91,7 +91,7 @@ Public Class frmStaffReturn
         ' fails.
         txtFilePreparationDate.Text = DateTime.Today
 
-        abc.Export()
+        submission.Export()
     End Sub
 
     Private Function GetHeaderDetails() As HeaderDto
