@@ -10,7 +10,7 @@ Public Class frmStaffReturn
     Dim _filename As String
 
 
-    Private Sub frmSubmissionFEW_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmStaffReturn_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CenterToParent()
 
         Text = FORM_TITLE
