@@ -3,7 +3,7 @@ Imports JSLibrary.HRGlobalFunctions
 Public Class frmStaffReturn
     Private Const FORM_TITLE As String = "FEW Submission"
     Private Const COLLECTION As String = "FEW"
-    Private Const PROTECTIVE_MARKETING As String = "OFFICIAL-SENSITIVE-Personal"
+    Private Const PROTECTIVE_MARKING As String = "OFFICIAL-SENSITIVE-Personal"
     Private Const SOFTWARE_SUPPLIER As String = "Northwind"
     Private Const SOFTWARE_PACKAGE As String = "Catalyst"
 
@@ -15,7 +15,7 @@ Public Class frmStaffReturn
 
         Text = FORM_TITLE
         txtCollection.Text = COLLECTION
-        txtProtectiveMarketing.Text = PROTECTIVE_MARKETING
+        txtProtectiveMarketing.Text = PROTECTIVE_MARKING
         txtSoftwareSupplier.Text = SOFTWARE_SUPPLIER
         txtSoftwarePackage.Text = SOFTWARE_PACKAGE
         txtReleaseNumber.Text = GetAssemblyVersion()
