@@ -12,7 +12,7 @@ Public Class DataSyncRepo
     Public Function XRefEntity_Add(ByVal xref As XRefEntity) As Boolean
 
         'QUERY
-        Dim jsSql As String = EmbeddedResources.GetEmbeddedResource("EldeTec.XRef_Add").ToString()
+        Dim jsSql As String = EmbeddedResources.GetEmbeddedResource("EldeTec.XRef_Add")
         jsSql = String.Format(jsSql, xref.entity, HRGlobalVariables.VARIATION_ID(), xref.code_id, "!", EscapeSingleQuotes(xref.description), "", xref.use_status_id)
 
         Dim intAffectedRow As Integer        'VALIDITY CHECK
@@ -30,7 +30,7 @@ Public Class DataSyncRepo
     Public Function SubRole_Add(ByVal subrole As FEWSubRole) As Boolean
 
         'QUERY
-        Dim jsSql As String = EmbeddedResources.GetEmbeddedResource("EldeTec.SubRole_Add").ToString()
+        Dim jsSql As String = EmbeddedResources.GetEmbeddedResource("EldeTec.SubRole_Add")
         jsSql = String.Format(jsSql, HRGlobalVariables.VARIATION_ID(), subrole.code_id, "!", EscapeSingleQuotes(subrole.description), subrole.role_id, "", subrole.use_status_id)
 
         Dim intAffectedRow As Integer        'VALIDITY CHECK
@@ -50,7 +50,7 @@ Public Class DataSyncRepo
     Public Function XRefEntity_Update(ByVal xref As XRefEntity) As Boolean
 
         'QUERY
-        Dim jsSql As String = EmbeddedResources.GetEmbeddedResource("EldeTec.XRef_UpdateById").ToString()
+        Dim jsSql As String = EmbeddedResources.GetEmbeddedResource("EldeTec.XRef_UpdateById")
         jsSql = String.Format(jsSql, xref.entity, HRGlobalVariables.VARIATION_ID(), xref.code_id, "!", EscapeSingleQuotes(xref.description), "", xref.use_status_id)
 
         Dim intAffectedRow As Integer        'VALIDITY CHECK
@@ -67,7 +67,7 @@ Public Class DataSyncRepo
     Public Function SubRole_Update(ByVal subrole As FEWSubRole) As Boolean
 
         'QUERY
-        Dim jsSql As String = EmbeddedResources.GetEmbeddedResource("EldeTec.SubRole_UpdateById").ToString()
+        Dim jsSql As String = EmbeddedResources.GetEmbeddedResource("EldeTec.SubRole_UpdateById")
         jsSql = String.Format(jsSql, HRGlobalVariables.VARIATION_ID(), subrole.code_id, "!", EscapeSingleQuotes(subrole.description), subrole.role_id, "", subrole.use_status_id)
 
         Dim intAffectedRow As Integer        'VALIDITY CHECK
@@ -87,7 +87,7 @@ Public Class DataSyncRepo
     Public Function XRefEntity_Delete(ByVal xref As XRefEntity) As Boolean
 
         'QUERY
-        Dim jsSql As String = EmbeddedResources.GetEmbeddedResource("EldeTec.XRef_DeleteById").ToString()
+        Dim jsSql As String = EmbeddedResources.GetEmbeddedResource("EldeTec.XRef_DeleteById")
         jsSql = String.Format(jsSql, xref.entity, HRGlobalVariables.VARIATION_ID(), xref.code_id)
 
         Dim intAffectedRow As Integer        'VALIDITY CHECK
@@ -104,7 +104,7 @@ Public Class DataSyncRepo
     Public Function SubRole_Delete(ByVal subrole As FEWSubRole) As Boolean
 
         'QUERY
-        Dim jsSql As String = EmbeddedResources.GetEmbeddedResource("EldeTec.SubRole_DeleteById").ToString()
+        Dim jsSql As String = EmbeddedResources.GetEmbeddedResource("EldeTec.SubRole_DeleteById")
         jsSql = String.Format(jsSql, HRGlobalVariables.VARIATION_ID(), subrole.code_id)
 
         Dim intAffectedRow As Integer        'VALIDITY CHECK
@@ -121,7 +121,7 @@ Public Class DataSyncRepo
     Public Function DeleteAll(entity As String) As Boolean
 
         'QUERY
-        Dim jsSql As String = EmbeddedResources.GetEmbeddedResource("EldeTec.Generic_DeleteAll").ToString()
+        Dim jsSql As String = EmbeddedResources.GetEmbeddedResource("EldeTec.Generic_DeleteAll")
         jsSql = String.Format(jsSql, entity, HRGlobalVariables.VARIATION_ID())
 
         'DELETE
