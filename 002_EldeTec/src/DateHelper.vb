@@ -26,13 +26,12 @@ Module DateHelper
     ''' </summary>
     Public Function FormatDateTimeStandard(ByVal sdatetime As String) As String
 
-        Dim dtStr As String = sdatetime
         Dim bIsDateConversionSuccessfull As Boolean
         Dim result As DateTime = New DateTime()
 
         ' The day and month order of ambiguous text such as "01/08/2024" follows the current
         ' culture.
-        bIsDateConversionSuccessfull = DateTime.TryParse(dtStr, result)
+        bIsDateConversionSuccessfull = DateTime.TryParse(sdatetime, result)
 
         If Not bIsDateConversionSuccessfull Then 'if the conversion is unsuccessful
             FormatDateTimeStandard = ""
@@ -50,11 +49,10 @@ Module DateHelper
     ''' </summary>
     Public Function FormatDateTimeUk(ByVal sdatetime As String) As String
 
-        Dim dtStr As String = sdatetime
         Dim bIsDateConversionSuccessfull As Boolean
         Dim result As DateTime = New DateTime()
 
-        bIsDateConversionSuccessfull = DateTime.TryParse(dtStr, result)
+        bIsDateConversionSuccessfull = DateTime.TryParse(sdatetime, result)
 
         If Not bIsDateConversionSuccessfull Then 'if the conversion is unsuccessful
             FormatDateTimeUk = ""

@@ -8,16 +8,13 @@ Public Module StaffReturnHelper
                                 ukPrn As String, serialNo As String) As String
 
         Dim stamp As DateTime = DateTime.Now
-        Dim formatFileName As String =
-            collection & "-" &
+        Return collection & "-" &
             ukPrn & "-" &
             GetYearFileFormat(yearOfCollection) & "-" &
             stamp.ToString("yyyyMMdd") & "-" &
             stamp.ToString("HHmmss") & "-" &
             serialNo &
             ".xml"
-
-        Return (formatFileName)
 
     End Function
 
@@ -27,11 +24,8 @@ Public Module StaffReturnHelper
     ''' </summary>
     Public Function GetYearFileFormat(yearOfCollection As String) As String
 
-        Dim card As String = yearOfCollection
-        Dim nextYear As String = (Convert.ToInt32(card) + 1).ToString
-        Dim yearFormat As String = card.Substring(card.Length - 2) & nextYear.Substring(nextYear.Length - 2)
-
-        Return (yearFormat)
+        Dim nextYear As String = (Convert.ToInt32(yearOfCollection) + 1).ToString
+        Return yearOfCollection.Substring(yearOfCollection.Length - 2) & nextYear.Substring(nextYear.Length - 2)
 
     End Function
 

@@ -28,12 +28,11 @@ Public Class XMLCreator
         Try
             ' The header year sets the default XML namespace, so it must be a numeric year string.
             Dim XMLns As String = _header.Year
-            Dim XMLFilename As String = _filename
 
             Dim fewMessage As Message = CreateMessage(_header)
             Dim xmlSerialiser As XmlSerializer = CreateXmlSerialiser(fewMessage, XMLns)
             Dim xmlSerialiserNamespaces As XmlSerializerNamespaces = CreateXmlSerialiserNamespaces(XMLns)
-            Using xmlStreamWriter As StreamWriter = CreateStreamWriter(XMLFilename)
+            Using xmlStreamWriter As StreamWriter = CreateStreamWriter(_filename)
                 xmlSerialiser.Serialize(xmlStreamWriter, fewMessage, xmlSerialiserNamespaces)
                 xmlStreamWriter.Flush()
                 xmlStreamWriter.Close()

@@ -98,7 +98,7 @@ Public Class frmStaffReturn
 
         ' FilePreparationDate holds today's date only, while DateTime holds the full time the
         ' header was built.
-        Dim dto As New HeaderDto With {
+        Return New HeaderDto With {
             .Collection = txtCollection.Text,
             .FilePreparationDate = DateTime.Today,
             .Year = cmbYears.SelectedItem.ToString,
@@ -110,8 +110,6 @@ Public Class frmStaffReturn
             .UKPRN = txtUkPrn.Text,
             .DateTime = Date.Now
         }
-
-        Return dto
     End Function
 
     ''' <summary>
