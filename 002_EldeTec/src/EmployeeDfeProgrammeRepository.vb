@@ -29,10 +29,10 @@ Public Class EmployeeDfeProgrammeRepository
         ' Fixed values are spliced in as quoted literals. Only map_id, emp_id and dfe_prog_id stay
         ' as "?" and are bound in that order.
         Dim sql_insert = "INSERT INTO pnlfewempdfemap (variation_id, map_id, emp_id, dfe_prog_id, u_version, note_id, use_status_id) VALUES (@VARIATION_ID,?,?,?,@U_VERSION,@NOTE_ID,@USE_STATUS_ID);"
-        sql_insert = sql_insert.Replace("@VARIATION_ID", (DbHelper.SingleQuote(HRGlobalVariables.VARIATION_ID)))
-        sql_insert = sql_insert.Replace("@U_VERSION", (DbHelper.SingleQuote("!")))
-        sql_insert = sql_insert.Replace("@NOTE_ID", (DbHelper.SingleQuote([String].Empty)))
-        sql_insert = sql_insert.Replace("@USE_STATUS_ID", (DbHelper.SingleQuote("A")))
+        sql_insert = sql_insert.Replace("@VARIATION_ID", DbHelper.SingleQuote(HRGlobalVariables.VARIATION_ID))
+        sql_insert = sql_insert.Replace("@U_VERSION", DbHelper.SingleQuote("!"))
+        sql_insert = sql_insert.Replace("@NOTE_ID", DbHelper.SingleQuote(String.Empty))
+        sql_insert = sql_insert.Replace("@USE_STATUS_ID", DbHelper.SingleQuote("A"))
         ' A blank map_id gets a new id from the "EVENT" sequence. Otherwise the caller's id is
         ' kept.
         Dim map_id = If(dfeProgramme.map_id Is Nothing OrElse dfeProgramme.map_id = "", HRDataFunctions.SEQ_ID("", "EVENT"), dfeProgramme.map_id)
@@ -50,7 +50,7 @@ Public Class EmployeeDfeProgrammeRepository
     Public Function Update(dfeProgramme As FEWEmployeeDfeProgramme) As Boolean Implements IEmployeeDfeProgrammeRepository.Update
         Dim params As New DynamicParameters()
         Dim sql_update As String = "UPDATE pnlfewempdfemap SET dfe_prog_id=? WHERE variation_id=@VARIATION_ID AND emp_id=? AND map_id=?"
-        sql_update = sql_update.Replace("@VARIATION_ID", (DbHelper.SingleQuote(HRGlobalVariables.VARIATION_ID)))
+        sql_update = sql_update.Replace("@VARIATION_ID", DbHelper.SingleQuote(HRGlobalVariables.VARIATION_ID))
         ' The member order must follow the placeholders: dfe_prog_id in SET, then emp_id and
         ' map_id in WHERE.
         params.AddDynamicParams(New With {.DFE_PROG_ID = dfeProgramme.dfe_prog_id, .EMP_ID = dfeProgramme.emp_id, .MAP_ID = dfeProgramme.map_id})
