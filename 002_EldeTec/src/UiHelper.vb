@@ -88,7 +88,7 @@ Module UiHelper
     ''' <summary>
     ''' Returns the combo index of the description for id, or -1. dict must not be Nothing.
     ''' </summary>
-    Public Function GetComboBoxSelectedItem(cmb As ComboBox, id As String, dict As Dictionary(Of Integer, String)) As Integer
+    Public Function GetComboBoxSelectedIndex(cmb As ComboBox, id As String, dict As Dictionary(Of Integer, String)) As Integer
 
         Dim lookupId As Integer = -1
 
@@ -116,7 +116,7 @@ Module UiHelper
     ''' The integer check only gates the search. The match itself compares code_id as text, so "07"
     ''' does not find "7". xrefs must not be Nothing.
     ''' </summary>
-    Public Function GetComboBoxSelectedItem(cmb As ComboBox, id As String, xrefs As List(Of XRefEntity)) As Integer
+    Public Function GetComboBoxSelectedIndex(cmb As ComboBox, id As String, xrefs As List(Of XRefEntity)) As Integer
 
         Dim lookupId As Integer = -1
         'See if id is an integer

@@ -458,25 +458,25 @@ Public Class frmStaffData
 
     Private Sub DisplayEmployeeData()
         Dim employee As FEWEmployee = _StaffData.GetEmployee(_EmpId)
-        cmbGender.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbGender, employee.gen_id, _Genders)
-        cmbEthnicity.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbEthnicity, employee.ethn_id, _Ethnicities)
-        cmbDisability.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbDisability, employee.disability, _Disabilities)
-        cmbMainRole.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbMainRole, employee.main_role, _SubRoles)
-        cmbReasonForLeaving.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbReasonForLeaving, employee.reason_leave, _ReasonsForLeaving)
-        cmbMainSubjectTaught.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbMainSubjectTaught, employee.main_subject_taught, _MainSubjectsTaught)
-        cmbHighestQualificationTaught.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbHighestQualificationTaught, employee.highest_qual_taught, _HighestQualificationsTaught)
-        cmbHighestQualificationEnglish.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbHighestQualificationEnglish, employee.highest_qual_eng, _HighestQualificationsEnglish)
-        cmbHighestQualificationMaths.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbHighestQualificationMaths, employee.highest_qual_maths, _HighestQualificationsMaths)
-        cmbHighestTeachingQualification.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbHighestTeachingQualification, employee.highest_teaching_qual, _HighestTeachingQualifications)
-        cmbTeacherQualificationBeingStudied.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbTeacherQualificationBeingStudied, employee.teacher_qual_studied, _TeacherQualificationsBeingStudied)
-        cmbTeacherQualificationFunding.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbTeacherQualificationFunding, employee.teacher_qual_fund, _TeacherQualificationFundings)
-        cmbProfessionalTeachingStatus.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbProfessionalTeachingStatus, employee.prof_teaching_status, _ProfessionalTeachingStatuses)
-        cmbIndustryExperienceDuration.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbIndustryExperienceDuration, employee.industry_exp_duration, _IndustryExperienceDurations)
-        cmbCurrentIndustryExperience.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbCurrentIndustryExperience, employee.curr_industry_exp, _CurrentIndustryExperiences)
-        cmbContractType.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbContractType, employee.con_type, _ContractTypes)
-        cmbCurrentPositionDuration.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbCurrentPositionDuration, employee.curr_pos_dur, _CurrentPositionDurations)
-        cmbFurtherEducationDuration.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbFurtherEducationDuration, employee.fur_edu_dur, _FurtherEducationDurations)
-        cmbNumberOfContracts.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbNumberOfContracts, employee.number_contracts, _NumberOfContracts)
+        cmbGender.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbGender, employee.gen_id, _Genders)
+        cmbEthnicity.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbEthnicity, employee.ethn_id, _Ethnicities)
+        cmbDisability.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbDisability, employee.disability, _Disabilities)
+        cmbMainRole.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbMainRole, employee.main_role, _SubRoles)
+        cmbReasonForLeaving.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbReasonForLeaving, employee.reason_leave, _ReasonsForLeaving)
+        cmbMainSubjectTaught.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbMainSubjectTaught, employee.main_subject_taught, _MainSubjectsTaught)
+        cmbHighestQualificationTaught.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbHighestQualificationTaught, employee.highest_qual_taught, _HighestQualificationsTaught)
+        cmbHighestQualificationEnglish.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbHighestQualificationEnglish, employee.highest_qual_eng, _HighestQualificationsEnglish)
+        cmbHighestQualificationMaths.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbHighestQualificationMaths, employee.highest_qual_maths, _HighestQualificationsMaths)
+        cmbHighestTeachingQualification.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbHighestTeachingQualification, employee.highest_teaching_qual, _HighestTeachingQualifications)
+        cmbTeacherQualificationBeingStudied.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbTeacherQualificationBeingStudied, employee.teacher_qual_studied, _TeacherQualificationsBeingStudied)
+        cmbTeacherQualificationFunding.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbTeacherQualificationFunding, employee.teacher_qual_fund, _TeacherQualificationFundings)
+        cmbProfessionalTeachingStatus.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbProfessionalTeachingStatus, employee.prof_teaching_status, _ProfessionalTeachingStatuses)
+        cmbIndustryExperienceDuration.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbIndustryExperienceDuration, employee.industry_exp_duration, _IndustryExperienceDurations)
+        cmbCurrentIndustryExperience.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbCurrentIndustryExperience, employee.curr_industry_exp, _CurrentIndustryExperiences)
+        cmbContractType.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbContractType, employee.con_type, _ContractTypes)
+        cmbCurrentPositionDuration.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbCurrentPositionDuration, employee.curr_pos_dur, _CurrentPositionDurations)
+        cmbFurtherEducationDuration.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbFurtherEducationDuration, employee.fur_edu_dur, _FurtherEducationDurations)
+        cmbNumberOfContracts.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbNumberOfContracts, employee.number_contracts, _NumberOfContracts)
         txtCampusIdentifier.Text = Trim(employee.campus_id)
         txtAnnualSalary.Text = Trim(employee.salary)
         txtHourlyRate.Text = Trim(employee.rate)
@@ -528,29 +528,29 @@ Public Class frmStaffData
                     ' Setting the role index raises SelectedIndexChanged when the index changes,
                     ' which refills this slot's sub-role list. The sub-role must therefore be
                     ' selected after the role, or it would be looked up in the old list.
-                    cmbRole1.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbRole1, t.role_id, _Roles)
+                    cmbRole1.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbRole1, t.role_id, _Roles)
                     cmbRole1.Tag = t.map_id
-                    cmbSubRole1.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbSubRole1, t.subrole_id, _SubRoles)
+                    cmbSubRole1.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbSubRole1, t.subrole_id, _SubRoles)
                     cmbSubRole1.Tag = t.map_id
                 Case 2
-                    cmbRole2.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbRole2, t.role_id, _Roles)
+                    cmbRole2.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbRole2, t.role_id, _Roles)
                     cmbRole2.Tag = t.map_id
-                    cmbSubRole2.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbSubRole2, t.subrole_id, _SubRoles)
+                    cmbSubRole2.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbSubRole2, t.subrole_id, _SubRoles)
                     cmbSubRole2.Tag = t.map_id
                 Case 3
-                    cmbRole3.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbRole3, t.role_id, _Roles)
+                    cmbRole3.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbRole3, t.role_id, _Roles)
                     cmbRole3.Tag = t.map_id
-                    cmbSubRole3.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbSubRole3, t.subrole_id, _SubRoles)
+                    cmbSubRole3.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbSubRole3, t.subrole_id, _SubRoles)
                     cmbSubRole3.Tag = t.map_id
                 Case 4
-                    cmbRole4.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbRole4, t.role_id, _Roles)
+                    cmbRole4.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbRole4, t.role_id, _Roles)
                     cmbRole4.Tag = t.map_id
-                    cmbSubRole4.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbSubRole4, t.subrole_id, _SubRoles)
+                    cmbSubRole4.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbSubRole4, t.subrole_id, _SubRoles)
                     cmbSubRole4.Tag = t.map_id
                 Case 5
-                    cmbRole5.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbRole5, t.role_id, _Roles)
+                    cmbRole5.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbRole5, t.role_id, _Roles)
                     cmbRole5.Tag = t.map_id
-                    cmbSubRole5.SelectedIndex = UiHelper.GetComboBoxSelectedItem(cmbSubRole5, t.subrole_id, _SubRoles)
+                    cmbSubRole5.SelectedIndex = UiHelper.GetComboBoxSelectedIndex(cmbSubRole5, t.subrole_id, _SubRoles)
                     cmbSubRole5.Tag = t.map_id
             End Select
             jobRoleIndex += 1
