@@ -3,19 +3,19 @@ Imports JSLibrary.HRGlobalFunctions
 Public Class frmStaffReturn
     Private Const FORM_TITLE As String = "FEW Submission"
     Private Const COLLECTION As String = "FEW"
-    Private Const PROTECTIVE_MARKETING As String = "OFFICIAL-SENSITIVE-Personal"
+    Private Const PROTECTIVE_MARKING As String = "OFFICIAL-SENSITIVE-Personal"
     Private Const SOFTWARE_SUPPLIER As String = "Northwind"
     Private Const SOFTWARE_PACKAGE As String = "Catalyst"
 
     Dim _filename As String
 
 
-    Private Sub frmSubmissionFEW_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmStaffReturn_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CenterToParent()
 
         Text = FORM_TITLE
         txtCollection.Text = COLLECTION
-        txtProtectiveMarketing.Text = PROTECTIVE_MARKETING
+        txtProtectiveMarketing.Text = PROTECTIVE_MARKING
         txtSoftwareSupplier.Text = SOFTWARE_SUPPLIER
         txtSoftwarePackage.Text = SOFTWARE_PACKAGE
         txtReleaseNumber.Text = GetAssemblyVersion()
@@ -81,7 +81,7 @@ Public Class frmStaffReturn
         Dim headerDetails As HeaderDto = GetHeaderDetails()
         Dim fileName As String = txtReportOutputLocation.Text & "\" & StaffReturnHelper.GetFileName(collectionName, year, ukPrn, serialNumber)
 
-        Dim abc = New FEWSubmission(headerDetails, fileName)
+        Dim submission = New FEWSubmission(headerDetails, fileName)
 
         ' Same name as in the full path above, kept without the folder for display and the success
         ' message.
@@ -91,14 +91,14 @@ Public Class frmStaffReturn
         ' fails.
         txtFilePreparationDate.Text = DateTime.Today
 
-        abc.Export()
+        submission.Export()
     End Sub
 
     Private Function GetHeaderDetails() As HeaderDto
 
         ' FilePreparationDate holds today's date only, while DateTime holds the full time the
         ' header was built.
-        Dim dto As New HeaderDto With {
+        Return New HeaderDto With {
             .Collection = txtCollection.Text,
             .FilePreparationDate = DateTime.Today,
             .Year = cmbYears.SelectedItem.ToString,
@@ -110,8 +110,6 @@ Public Class frmStaffReturn
             .UKPRN = txtUkPrn.Text,
             .DateTime = Date.Now
         }
-
-        Return dto
     End Function
 
     ''' <summary>
